@@ -1,0 +1,65 @@
+Partial Class fMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents frameURL As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdFavorites As System.Windows.Forms.Button
+    Friend WithEvents cmdLoadURL As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents tvSites As System.Windows.Forms.TreeView
+    Friend WithEvents lblLists As System.Windows.Forms.Label
+    Friend WithEvents chkAll As System.Windows.Forms.CheckBox
+    Friend WithEvents txtURL As System.Windows.Forms.ComboBox
+    Friend WithEvents menuHelp As System.Windows.Forms.MenuStrip
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VideoDemonsrationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContactUsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PurchaseALicenseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VisitProductWebsiteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutThisProductToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbFPS As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNewHierarchy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnNewCalculatedField As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRunStatistics As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExportToDatabase As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sb As System.Windows.Forms.StatusStrip
+    Friend WithEvents txtSite As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents List As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Fields As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblWarning As System.Windows.Forms.Label
+    Friend WithEvents dialogSave As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents tlpMain As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents fps As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fps_Sheet1 As FarPoint.Win.Spread.SheetView
+
+    Friend WithEvents splitMain As System.Windows.Forms.SplitContainer
+    Friend WithEvents tlpLeft As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpRight As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Public WithEvents pb As AMTWebEditNET.ProgBarPlus
+    Friend WithEvents pFields As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents imgField As System.Windows.Forms.PictureBox
+    Friend WithEvents lblPleaseWait As System.Windows.Forms.Label
+    Friend WithEvents pWait As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents tlpTrialOver As TableLayoutPanel
+    Friend WithEvents lblProductPage As LinkLabel
+    Friend WithEvents lblLicenseKey As LinkLabel
+    Friend WithEvents lblPurchaseLicense As LinkLabel
+    Friend WithEvents lblProgressMain As Label
+    Friend WithEvents imgWait As PictureBox
+    Friend WithEvents ilTree As ImageList
+    Friend WithEvents cmdSave As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents tlpFieldLegends As TableLayoutPanel
+    Friend WithEvents lblSharePointFields As Label
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents PictureBox4 As PictureBox
+    Friend WithEvents lblFieldsHierarchy As Label
+End Class
