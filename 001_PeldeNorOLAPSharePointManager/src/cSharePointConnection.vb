@@ -5,7 +5,20 @@ Imports Microsoft.SharePoint.Client
 ''' succeeded.
 ''' </summary>
 Public Class cSharePointConnection
-    Public ServerPath As String
+    Private strServerPath As String
+
+    ''' <summary>
+    ''' The site that every later call on this object works on, so cCSOM is given it too.
+    ''' </summary>
+    Public Property ServerPath As String
+        Get
+            Return strServerPath
+        End Get
+        Set(value As String)
+            strServerPath = value
+            If objCSOM IsNot Nothing Then objCSOM.SiteURL = value
+        End Set
+    End Property
     Public ListName As String
     Public ListGUID As String
     Private objCSOM As cCSOM

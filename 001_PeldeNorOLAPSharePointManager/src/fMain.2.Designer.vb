@@ -39,7 +39,7 @@ Partial Class fMain
     Friend WithEvents tlpRight As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Public WithEvents pb As AMTWebEditNET.ProgBarPlus
+    Public WithEvents pb As ZenneRix.ProgBarPlus
     Friend WithEvents pFields As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents imgField As System.Windows.Forms.PictureBox
     Friend WithEvents lblPleaseWait As System.Windows.Forms.Label

@@ -126,6 +126,9 @@ L0:
 
 440:                sb.Items("List").Text = strListName
 
+                ' The list is opened on the site part of the typed URL.
+                strSiteURL = objSharePointNavigation.ServerPath
+
 450:                If LoadSPList("list") Then
 
 460:                    strSiteURL = objSharePointList.ServerPath
@@ -247,6 +250,10 @@ LoadAllSites:
 1170:       End If
 
 1180:   Else
+            ' A site that cannot be opened is told as one that cannot be read.
+            lblWarning.Text = "Invalid site or credential! Please try again!"
+            lblProgressMain.Text = "Please enter a valid SharePoint site and credential!"
+            lblWarning.Visible = True
 1190:       pWait.Visible = True
 1200:       splitMain.Visible = False
 1210:   End If

@@ -124,7 +124,7 @@ DoErr:
                     ' Registry key is the site URL without a trailing slash plus "/" and the list
                     ' name; e.g. "site/" and "Tasks" give "site/Tasks", the same key
                     ' SetSelectedFields reads.
-                    Call Me.LoadFields(mGenericFunctions.fncClearEndSlash(strSiteURL) & "/" & strListName)
+                    Call Me.LoadFields(modGlobal.fncClearEndSlash(strSiteURL) & "/" & strListName)
 
                     pFields.Visible = False
                     tlpRight.Visible = True

@@ -318,7 +318,7 @@ trap:
 580:
         lblProgressMain.Text = "Please wait... retrieving items from the list"
 590:
-        strFullRegistryPath = mGenericFunctions.fncClearEndSlash(strURL) + "/" + strListName
+        strFullRegistryPath = modGlobal.fncClearEndSlash(strURL) + "/" + strListName
 
 600:
         ' The field selection and the favourite are stored before any items are fetched, so they
@@ -529,7 +529,7 @@ trap:
 
 300:
         ' The folder is created on first use; the returned path always ends with "\".
-        strLocalDB = mGenericFunctions.fncClearEndSlash(My.Computer.FileSystem.SpecialDirectories.MyDocuments) + "\PeldeNor OLAP Manager for SharePoint\"
+        strLocalDB = modGlobal.fncClearEndSlash(My.Computer.FileSystem.SpecialDirectories.MyDocuments) + "\PeldeNor OLAP Manager for SharePoint\"
 310:
         If Not My.Computer.FileSystem.DirectoryExists(strLocalDB) Then
             My.Computer.FileSystem.CreateDirectory(strLocalDB)
@@ -548,7 +548,7 @@ trap:
         On Error GoTo trap
 
 20:
-        Dim strMDBPath As String = mGenericFunctions.fncClearEndSlash(getLocalDB()) + "\" + strList + ".mdb"
+        Dim strMDBPath As String = modGlobal.fncClearEndSlash(getLocalDB()) + "\" + strList + ".mdb"
 
 30:
         If My.Computer.FileSystem.FileExists(strMDBPath) Then
@@ -567,7 +567,7 @@ trap:
                 ' If the old file cannot be deleted, the export goes to a new name instead, e.g.
                 ' "Tasks_4821.mdb" from GetRandom(1000, 9999); that name is not checked for an
                 ' existing file.
-                strMDBPath = mGenericFunctions.fncClearEndSlash(getLocalDB()) & "\" & strList & "_" & mGenericFunctions.GetRandom(1000, 9999) & ".mdb"
+                strMDBPath = modGlobal.fncClearEndSlash(getLocalDB()) & "\" & strList & "_" & mGenericFunctions.GetRandom(1000, 9999) & ".mdb"
 80:
 
             End If

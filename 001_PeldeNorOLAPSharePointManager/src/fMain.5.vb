@@ -367,7 +367,7 @@ L0:
 200:        objResults = New Dictionary(Of String, cField)
 210:        objDocResults = New Dictionary(Of String, cField)
 
-220:        If objSharePointNavigation.GetWebSite(objResults, objDocResults, , "", intListType) = True Then
+220:        If objSharePointNavigation.GetWebSite(objResults, objDocResults, False, "", intListType) = True Then
 
 230:            If Not objDocResults Is Nothing Then
 240:                If objDocResults.Count > 0 Then

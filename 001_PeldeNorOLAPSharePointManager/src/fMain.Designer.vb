@@ -450,6 +450,7 @@ Partial Class fMain
         '
         'splitMain
         '
+        Me.splitMain.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.splitMain.Location = New System.Drawing.Point(3, 3)
         Me.splitMain.Name = "splitMain"
         '

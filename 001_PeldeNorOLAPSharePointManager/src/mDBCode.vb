@@ -165,7 +165,7 @@ L1:
     Public Function subFillDataToDB( _
                ByRef dicTickets As Generic.Dictionary(Of String, cData), _
                objSelectedFields As cSharePointFields, _
-               ByRef pb As AMTWebEditNET.ProgBarPlus, _
+               ByRef pb As ZenneRix.ProgBarPlus, _
                ByRef lblProgressMain As Windows.Forms.Label, _
                ByVal blnStatisticsMode As Boolean) As Boolean
 
@@ -267,7 +267,7 @@ L1:
 
                 ' The argument is the encoded registry path and the encoded Access file path, each
                 ' followed by "|".
-                Call subExecute(strEXEFileName, EncodeParameterFriendly(mRegistry.EncodeFolderPath(strFullRegistryPath)) & "|" & EncodeParameterFriendly(strFullAccessFilePath) & "|")
+                Call subExecute(strEXEFileName, EncodeParameterFriendly(modGlobal.EncodeFolderPath(strFullRegistryPath)) & "|" & EncodeParameterFriendly(strFullAccessFilePath) & "|")
 
             Else
                 MsgBox("This particular SharePoint list has no items!", MsgBoxStyle.Critical, "PeldeNor OLAP for SharePoint")
@@ -280,7 +280,7 @@ L1:
 
         objData = Nothing
 
-        Exit Function
+        Return blnResult
 L0:
 
         blnResult = False

@@ -713,12 +713,12 @@ Err_Handler:
 10:     Err.Clear()
     End Sub
     ''' <summary>
-    ''' Comma-separated fields in this order: family name, size in points, style sum and unit.
+    ''' Comma-separated fields in this order: family name, size in points, style flags and unit.
     ''' GetFontFromString reads them back in the same order.
     ''' </summary>
     Private Function FontToString(ByVal oFont As Font) As String
         On Error Resume Next
-1:      FontToString = oFont.FontFamily.Name & "," & oFont.SizeInPoints & "," & ((CType(oFont.Bold, Short)) + CType(oFont.Underline, Short) + CType(oFont.Strikeout, Short) + CType(oFont.Italic, Short)) & "," & oFont.Unit
+1:      FontToString = oFont.FontFamily.Name & "," & oFont.SizeInPoints & "," & CInt(oFont.Style) & "," & oFont.Unit
         Err.Clear()
     End Function
     ''' <summary>

@@ -19,8 +19,6 @@ Partial Public Class frmMain
     Dim objReportFolderNode As TreeNode
     Dim strCurrentActiveViewPath As String = ""
 
-    Dim Bit64App As Boolean = False
-
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
@@ -78,7 +76,9 @@ Partial Public Class frmMain
 120:        If strFullDB <> "" Then
 130:            arrParams = Split(strFullDB, "|")
 140:            strList = DecodeParameterFriendly(fNZ(arrParams(0), vbChar, False))
-150:            strFullDB = DecodeParameterFriendly(fNZ(arrParams(1), vbChar, False))
+            ' Element 0 is the list name and element 1 the database path; a command line without "|"
+            ' lacks the path.
+150:            strFullDB = DecodeParameterFriendly(fNZ(If(UBound(arrParams) >= 1, arrParams(1), ""), vbChar, False))
 160:            If strFullDB = "" Or strList = "" Then
 170:                MsgBox("Please run this statistics tool from the Manager dialog!", vbCritical)
 180:            Else
@@ -108,8 +108,6 @@ e0:
                 GetMeasureFunction = TFunction.tfCount
             Case "Distinct Count"
                 GetMeasureFunction = TFunction.tfDistinct
-            ' Element 0 is the list name and element 1 the database path. A command line without
-            ' "|" fails at element 1 and goes to e0.
             Case "Max"
                 GetMeasureFunction = TFunction.tfMax
             Case "Min"
@@ -120,30 +118,8 @@ e0:
                 GetMeasureFunction = TFunction.tfSum
         End Select
     End Function
-    ''' <summary>
-    ''' Each space becomes "*_*" and DecodeParameterFriendly reverses this. A path that already
-    ''' contains "*_*" will come back with a space in its place.
-    ''' </summary>
-    Public Function EncodeParameterFriendly(ByVal strDBPath As String) As String
-        EncodeParameterFriendly = Replace(strDBPath, " ", "*_*")
-    End Function
     Public Function DecodeParameterFriendly(ByVal strRawPath As String) As String
         DecodeParameterFriendly = Replace(strRawPath, "*_*", " ")
-    End Function
-    ''' <summary>
-    ''' Before frmMain_Load sets Bit64App, this always reports "32-bit".
-    ''' </summary>
-    Public Function GetBitness() As String
-        Dim strReturn As String = ""
-
-        If Bit64App = True Then
-            strReturn = "64-bit"
-        Else
-            strReturn = "32-bit"
-        End If
-
-        Return strReturn
-
     End Function
 
 End Class

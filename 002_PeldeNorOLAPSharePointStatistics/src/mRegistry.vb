@@ -199,4 +199,35 @@ Module mRegistry
 
     End Function
 
+    ''' <summary>
+    ''' Reads a setting of the programs under HKCU Software\PeldeNor\OSS\&lt;section&gt; (the key itself
+    ''' when the section is ""). A missing or empty value gives strDefault.
+    ''' </summary>
+    Public Function ReadSettingFromRegistry(strSection As String, strName As String, strDefault As String) As String
+        Dim strValue As String = ReadFromRegistry(RegistryHive.CurrentUser, fncSettingKey(strSection), strName, "")
+        If strValue = "" Then strValue = strDefault
+        Return strValue
+    End Function
+
+    Public Function WriteSettingToRegistry(strSection As String, strName As String, strValue As String) As Boolean
+        Return WriteToRegistry(RegistryHive.CurrentUser, fncSettingKey(strSection), strName, strValue)
+    End Function
+
+    Private Function fncSettingKey(strSection As String) As String
+        If strSection = "" Then Return "Software\PeldeNor\OSS"
+        Return "Software\PeldeNor\OSS\" & strSection
+    End Function
+
+    ''' <summary>
+    ''' The field choice of a list (cSharePointFields.ToStringRecord) is value "Fields" under
+    ''' Software\PeldeNor\OSS\&lt;EncodeFolderPath of the list's path&gt;, where the Statistics program reads it.
+    ''' </summary>
+    Public Function ReadFieldsFromRegistry(strListPath As String) As String
+        Return ReadSettingFromRegistry(EncodeFolderPath(strListPath), "Fields", "")
+    End Function
+
+    Public Function WriteFieldsToRegistry(strListPath As String, strFields As String) As Boolean
+        Return WriteSettingToRegistry(EncodeFolderPath(strListPath), "Fields", strFields)
+    End Function
+
 End Module

@@ -5,10 +5,15 @@ Module modGlobal
   Public Const COLUMN_SEPARATOR As String = ";"
   Public Const ROW_SEPARATOR As String = vbCrLf
 
+  ' The VariantType that fNZ reads its values as text by (VB's constants have none for Char).
+  Public Const vbChar As VariantType = VariantType.Char
+
   Public Const STRPRODUCTNAME As String = "PeldeNor OLAP Statistics for Sharepoint"
 
   Public strCalculatedTAG As String = "CALCULATED"
   Public strCompositeTAG As String = "COMPOSITE"
+
+  Public Bit64App As Boolean = False
 
   Public Const CONT_GRID_UI_SETTINGS_FILE As String = "GridUISettings.uinterface" 'The file to contain the UI settings of grid
   Public Const CONT_CHART_UI_SETTINGS_FILE As String = "ChartUISettings.uinterface"  'The file to contain the UI settings of chart
@@ -196,5 +201,28 @@ E0:
 E0:
 100: subGlobalErrorHandler(Err.Description, Err.Number, Erl(), "Outlook.IsCurrentAppRunningIn64Bit")
 End Function
+
+    ''' <summary>
+    ''' Each space becomes "*_*" and DecodeParameterFriendly reverses this. A path that already
+    ''' contains "*_*" will come back with a space in its place.
+    ''' </summary>
+    Public Function EncodeParameterFriendly(ByVal strDBPath As String) As String
+        EncodeParameterFriendly = Replace(strDBPath, " ", "*_*")
+    End Function
+    ''' <summary>
+    ''' Before frmMain_Load sets Bit64App, this always reports "32-bit".
+    ''' </summary>
+    Public Function GetBitness() As String
+        Dim strReturn As String = ""
+
+        If Bit64App = True Then
+            strReturn = "64-bit"
+        Else
+            strReturn = "32-bit"
+        End If
+
+        Return strReturn
+
+    End Function
 
 End Module

@@ -1,0 +1,28 @@
+' Stand-in for RadarSoft's library (not the real product): the grid's appearance members that
+' frmMain's designer sets, plain holders of what is set. The grid's working part is in other files.
+Imports RadarSoft.Common
+
+Namespace RadarSoft.WinForms.Grid
+
+    Partial Public Class TOLAPGrid
+        Implements System.ComponentModel.ISupportInitialize
+
+        Public Property AllowEndUserDocking As Boolean
+        Public Property AllowEndUserSplitting As Boolean
+        Public Property DeserializeDockContent As Object
+        Public Property Skin As TSkinType
+        Public Property OLAPControlSettings As New TOLAPControlSettings
+        Public Property OLAPDockSettings As New TOLAPDockSettings
+        Public Property OLAPExport As New TOLAPExport
+        Public Property OLAPGridSettings As New TOLAPGridBaseSettings
+        Public Property OLAPPivotAppearance As New TOLAPPivotAppearance
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+
+    End Class
+
+End Namespace
