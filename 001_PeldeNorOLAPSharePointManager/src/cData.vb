@@ -80,6 +80,9 @@ ErrorHandler:
                                 Case mDBCode.DBDataType.eLookup
                                     strVal = SharePointLookupFieldToString(strVal)
                                 Case mDBCode.DBDataType.eText, mDBCode.DBDataType.eMemo
+                                    ' A multi-choice value is an array of its choices, joined
+                                    ' as several users are.
+                                    If IsArray(strVal) Then strVal = Join(strVal, ",")
                                     ' Long text keeps only its first 200 characters. For example,
                                     ' a 250-character value is stored as characters 1 to 200.
                                     If Len(CStr(strVal)) > 200 Then

@@ -143,7 +143,7 @@ GestionErreur:
 80:                 With objSharePointField
 90:                     strLine = .Name & ";"
 100:                    strLine = strLine & .Caption & ";"
-110:                    strLine = strLine & .FieldType & ";"
+110:                    strLine = strLine & .FieldType.ToString() & ";"
 120:                    strLine = strLine & .functionName & ";"
 130:                    strLine = strLine & .Formula
 140:                End With
@@ -165,8 +165,8 @@ GestionErreur:
     ''' <summary>
     ''' Adds to the current list without clearing it, so names already present keep their entry.
     ''' Rows with fewer than three ";" parts are skipped. Every field read is marked selected
-    ''' because the record carries no flag. FieldType must convert with CInt; otherwise the handler
-    ''' runs and the rows after it are not read.
+    ''' because the record carries no flag. FieldType is the type's name (or number); anything else
+    ''' runs the handler and the rows after it are not read.
     ''' </summary>
     Public Sub FromString(StringToParse As String)
 40:     On Error GoTo GestionErreur
@@ -184,7 +184,7 @@ GestionErreur:
 120:                .Name = objfield(0)
 130:                .Caption = objfield(1)
 140:                .IsSelected = True
-150:                .FieldType = CInt(objfield(2))
+150:                .FieldType = GetEquivalentSharePointDataType(objfield(2))
 160:                .functionName = objfield(3)
 170:                .Formula = objfield(4)
 180:            End With

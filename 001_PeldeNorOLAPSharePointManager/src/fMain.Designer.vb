@@ -372,7 +372,6 @@ Partial Class fMain
         Me.btnExportToDatabase.Size = New System.Drawing.Size(109, 47)
         Me.btnExportToDatabase.Text = "Export to Database"
         Me.btnExportToDatabase.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.btnExportToDatabase.Visible = False
         '
         'chkAll
         '

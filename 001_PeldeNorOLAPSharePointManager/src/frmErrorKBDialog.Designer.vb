@@ -50,6 +50,7 @@ Partial Class frmErrorKBDialog
         Me.txtSuggestion.ReadOnly = True
         Me.txtSuggestion.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtSuggestion.Size = New System.Drawing.Size(460, 90)
+        Me.txtSuggestion.TabStop = False
         Me.txtSuggestion.TabIndex = 2
         '
         'Label1

@@ -24,7 +24,8 @@ Public Module mGenericFunctions
 
         If System.IO.File.Exists(strExe) Then
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
-                Process.Start("mono", """" & strExe & """ " & strParams)
+                ' Mono splits the arguments as a shell does, so they are quoted to keep their backslashes.
+                Process.Start("mono", """" & strExe & """ """ & strParams & """")
             Else
                 Process.Start(strExe, strParams)
             End If

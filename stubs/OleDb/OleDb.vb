@@ -15,26 +15,18 @@ Namespace Global.System.Data.OleDb
         Public Property ConnectionString As String = ""
         Friend Sqlite As SqliteConnection
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(connectionString As String)
-            Me.ConnectionString = connectionString
-        End Sub
-
         ''' <summary>Opens the file named by Data Source. Like the Access provider, it neither
         ''' creates a missing file nor serves another provider.</summary>
         Public Sub Open()
             Dim cs As New Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
             Dim provider As String = If(cs.ContainsKey("Provider"), CStr(cs("Provider")), "")
-            If Not provider.StartsWith("Microsoft.ACE.OLEDB.", StringComparison.OrdinalIgnoreCase) AndAlso
-               Not provider.StartsWith("Microsoft.Jet.OLEDB.", StringComparison.OrdinalIgnoreCase) Then
+            If Not provider.StartsWith("Microsoft.ACE.OLEDB.", StringComparison.OrdinalIgnoreCase) Then
                 Throw New InvalidOperationException("The '" & provider & "' provider is not registered on the local machine.")
             End If
             ' The programs write Windows paths; SQLite opens the file natively, past Mono's IO mapping.
             Dim path As String = CStr(cs("Data Source")).Replace("\"c, IO.Path.DirectorySeparatorChar)
             If Not IO.File.Exists(path) Then Throw New IO.FileNotFoundException("Could not find file '" & path & "'.")
-            Sqlite = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = path, .FailIfMissing = True}.ToString())
+            Sqlite = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = path}.ToString())
             Sqlite.Open()
         End Sub
 

@@ -49,8 +49,8 @@ Namespace RadarSoft.WinForms.Desktop
     End Class
 
     Public Class TCubeMeasure
-        Public ReadOnly ColumnName As String
-        Public ReadOnly DisplayName As String
+        Friend ReadOnly ColumnName As String
+        Friend ReadOnly DisplayName As String
         Public DefaultFormat As String = ""
         Public AggregateFunction As TFunction = TFunction.tfSum
 
@@ -92,13 +92,13 @@ Namespace RadarSoft.WinForms.Desktop
 
     ''' <summary>A hierarchy of the cube: one column (or a date part of it), or a composite of such levels.</summary>
     Public Class TCubeHierarchy
-        Public ReadOnly DimensionName As String
-        Public ReadOnly DisplayName As String
-        Public ReadOnly ColumnName As String
-        Public ReadOnly NameColumn As String
-        Public ReadOnly MembersType As TBIMembersType?
+        Friend ReadOnly DimensionName As String
+        Friend ReadOnly DisplayName As String
+        Friend ReadOnly ColumnName As String
+        Friend ReadOnly NameColumn As String
+        Friend ReadOnly MembersType As TBIMembersType?
         ''' <summary>The levels from the top down; a plain hierarchy is its own one level.</summary>
-        Public ReadOnly Levels As New List(Of TCubeHierarchy)
+        Friend ReadOnly Levels As New List(Of TCubeHierarchy)
 
         Friend Sub New(ByVal dimension As String, ByVal caption As String, ByVal column As String, ByVal nameColumn As String, ByVal membersType As TBIMembersType?)
             DimensionName = dimension
@@ -109,7 +109,7 @@ Namespace RadarSoft.WinForms.Desktop
             If column IsNot Nothing Then Levels.Add(Me)
         End Sub
 
-        Public ReadOnly Property IsComposite As Boolean
+        Friend ReadOnly Property IsComposite As Boolean
             Get
                 Return ColumnName Is Nothing
             End Get

@@ -65,8 +65,8 @@ Namespace RadarSoft.WinForms
     End Class
 
     Public Class THierarchy
-        Public ReadOnly Grid As TPivotCore
-        Public ReadOnly CubeHierarchy As TCubeHierarchy
+        Friend ReadOnly Grid As TPivotCore
+        Friend ReadOnly CubeHierarchy As TCubeHierarchy
 
         Friend Sub New(ByVal grid As TPivotCore, ByVal cubeHierarchy As TCubeHierarchy)
             Me.Grid = grid
@@ -90,7 +90,7 @@ Namespace RadarSoft.WinForms
 
     Public Class TDimension
         Public ReadOnly Grid As TPivotCore
-        Public ReadOnly DisplayName As String
+        Friend ReadOnly DisplayName As String
         Public ReadOnly Hierarchies As New List(Of THierarchy)
 
         Friend Sub New(ByVal grid As TPivotCore, ByVal name As String)
@@ -109,7 +109,7 @@ Namespace RadarSoft.WinForms
 
     Public Class TMeasure
         Public ReadOnly Grid As TPivotCore
-        Public ReadOnly CubeMeasure As TCubeMeasure
+        Friend ReadOnly CubeMeasure As TCubeMeasure
         Private _Visible As Boolean
 
         Friend Sub New(ByVal grid As TPivotCore, ByVal cubeMeasure As TCubeMeasure)
@@ -156,16 +156,16 @@ Namespace RadarSoft.WinForms
         Private _Cube As TOLAPCube
         Private _UpdateCount As Integer
         Public ReadOnly AxesLayout As TAxesLayout
-        Public ReadOnly Dimensions As New TDimensions
-        Public ReadOnly Measures As New TMeasures
+        Friend ReadOnly Dimensions As New TDimensions
+        Friend ReadOnly Measures As New TMeasures
         ''' <summary>Raised when what is shown changes (not while an update is under way).</summary>
-        Public Event LayoutChanged As EventHandler
+        Friend Event LayoutChanged As EventHandler
 
-        Public Sub New()
+        Friend Sub New()
             AxesLayout = New TAxesLayout(Me)
         End Sub
 
-        Public Property Cube As TOLAPCube
+        Friend Property Cube As TOLAPCube
             Get
                 Return _Cube
             End Get
@@ -201,11 +201,11 @@ Namespace RadarSoft.WinForms
             Changed()
         End Sub
 
-        Public Sub BeginUpdate()
+        Friend Sub BeginUpdate()
             _UpdateCount += 1
         End Sub
 
-        Public Sub EndUpdate()
+        Friend Sub EndUpdate()
             If _UpdateCount > 0 Then _UpdateCount -= 1
             Changed()
         End Sub
@@ -215,7 +215,7 @@ Namespace RadarSoft.WinForms
         End Sub
 
         ''' <summary>Puts the hierarchy on the axis at the index (past the end: last), taking it off the other axis.</summary>
-        Public Sub Pivoting(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea, ByVal Index As Integer)
+        Friend Sub Pivoting(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea, ByVal Index As Integer)
             AxesLayout.RowAxis.Remove(Hierarchy)
             AxesLayout.ColumnAxis.Remove(Hierarchy)
             Dim axis = AxesLayout.Axis(Area)
@@ -224,24 +224,24 @@ Namespace RadarSoft.WinForms
         End Sub
 
         ''' <summary>Shows the measure, with the measures on the given axis.</summary>
-        Public Sub Pivoting(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
+        Friend Sub Pivoting(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
             AxesLayout.MeasureLayout = Area
             Measure.Visible = True
         End Sub
 
-        Public Sub PivotingFirst(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
+        Friend Sub PivotingFirst(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
             Pivoting(Hierarchy, Area, 0)
         End Sub
 
-        Public Sub PivotingLast(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
+        Friend Sub PivotingLast(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
             Pivoting(Hierarchy, Area, Integer.MaxValue)
         End Sub
 
-        Public Sub PivotingOut(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
+        Friend Sub PivotingOut(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
             If AxesLayout.Axis(Area).Remove(Hierarchy) Then Changed()
         End Sub
 
-        Public Sub PivotingOut(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
+        Friend Sub PivotingOut(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
             If AxesLayout.MeasureLayout = Area Then Measure.Visible = False
         End Sub
 
@@ -290,7 +290,7 @@ Namespace RadarSoft.WinForms
             If measuresOnRows Then t.RowTitles.Add("Measures")
             For Each c In colEntries
                 Dim caption = colCaption(c.Item1)
-                If c.Item2 IsNot Nothing Then caption = If(caption = "", c.Item2.DisplayName, caption & vbLf & c.Item2.DisplayName)
+                If c.Item2 IsNot Nothing Then caption = If(caption = "", c.Item2.DisplayName, caption & " - " & c.Item2.DisplayName)
                 t.ColumnLabels.Add(caption)
             Next
             For Each r In rowEntries

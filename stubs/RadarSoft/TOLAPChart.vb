@@ -121,7 +121,7 @@ Namespace RadarSoft.WinForms.GridChart
                 Return
             End If
             Dim series = Table.ColumnLabels.Count
-            Dim legendWidth = Math.Min(Width \ 3, CInt(Table.ColumnLabels.Max(Function(l) g.MeasureString(l.Replace(vbLf, " - "), Font).Width)) + 30)
+            Dim legendWidth = Math.Min(Width \ 3, CInt(Table.ColumnLabels.Max(Function(l) g.MeasureString(l, Font).Width)) + 30)
             Dim plot As New Rectangle(50, 20, Math.Max(10, Width - legendWidth - 70), Math.Max(10, Height - 70))
             Dim all = Table.Values.SelectMany(Function(v) v).Where(Function(v) v.HasValue).Select(Function(v) v.Value).ToList()
             Dim top = Math.Max(0, If(all.Count = 0, 1, all.Max())), bottom = Math.Min(0, If(all.Count = 0, 0, all.Min()))
@@ -150,7 +150,7 @@ Namespace RadarSoft.WinForms.GridChart
                 Using b As New SolidBrush(Palette(s Mod Palette.Length))
                     g.FillRectangle(b, plot.Right + 20, plot.Top + s * 18, 12, 12)
                 End Using
-                g.DrawString(Table.ColumnLabels(s).Replace(vbLf, " - "), Font, Brushes.Black, plot.Right + 36, plot.Top + s * 18 - 1)
+                g.DrawString(Table.ColumnLabels(s), Font, Brushes.Black, plot.Right + 36, plot.Top + s * 18 - 1)
             Next
         End Sub
     End Class

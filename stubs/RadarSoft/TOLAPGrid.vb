@@ -15,8 +15,6 @@ Namespace RadarSoft.WinForms.Grid
             .AllowUserToDeleteRows = False, .RowHeadersVisible = False, .BackgroundColor = SystemColors.Window}
 
         Public Sub New()
-            _View.ColumnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.True
-            _View.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
             Controls.Add(_View)
             _Toolbox = New TToolbox(_Pivot, Me)
             AddHandler _Pivot.LayoutChanged, Sub() ShowFigures()
@@ -105,6 +103,7 @@ Namespace RadarSoft.WinForms.Grid
             For i = 0 To t.RowLabels.Count - 1
                 _View.Rows.Add(t.RowLabels(i).Concat(t.Texts(i)).Cast(Of Object)().ToArray())
             Next
+            _View.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
         End Sub
 
     End Class

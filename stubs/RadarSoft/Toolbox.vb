@@ -32,7 +32,7 @@ Namespace RadarSoft.WinForms
             AddHandler pivot.LayoutChanged, Sub() Fill()
         End Sub
 
-        ''' <summary>Lists the dimensions with their hierarchies, marked with the axis they stand on, and the measures.</summary>
+        ''' <summary>Lists the dimensions of an active cube with their hierarchies, marked with the axis they stand on, and the measures.</summary>
         Private Sub Fill()
             Dim expanded = Tree.Nodes.Cast(Of TreeNode)().Where(Function(n) n.IsExpanded).Select(Function(n) n.Text).ToList()
             Dim selected = Tree.SelectedNode?.Tag
@@ -41,6 +41,7 @@ Namespace RadarSoft.WinForms
             Tree.Nodes.Clear()
             Dim groups = _Pivot.Dimensions.Select(Function(d) Tuple.Create(d.DisplayName, d.Hierarchies.Cast(Of Object)())).ToList()
             If _Pivot.Measures.Count > 0 Then groups.Add(Tuple.Create("Measures", _Pivot.Measures.Cast(Of Object)()))
+            If _Pivot.Cube Is Nothing OrElse Not _Pivot.Cube.Active Then groups.Clear()
             For Each g In groups
                 Dim parent = Tree.Nodes.Add(g.Item1)
                 For Each item In g.Item2

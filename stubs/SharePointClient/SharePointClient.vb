@@ -11,7 +11,6 @@ Namespace Microsoft.SharePoint.Client
 
     ''' <summary>The library's own numbers (the code stores and reads them as numbers and names).</summary>
     Public Enum FieldType
-        Invalid = 0
         [Integer] = 1
         Text = 2
         Note = 3
