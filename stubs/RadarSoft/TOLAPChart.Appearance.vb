@@ -6,7 +6,6 @@ Imports RadarSoft.CommonChart
 Namespace RadarSoft.WinForms.GridChart
 
     Partial Public Class TOLAPChart
-        Implements System.ComponentModel.ISupportInitialize
         Implements TOLAPControlGeneral(Of TOLAPPivotAppearanceChart, TOLAPGridSettingsChart, TOLAPControlSettingsChart)
 
         Public Property AllowEndUserDocking As Boolean
@@ -21,12 +20,6 @@ Namespace RadarSoft.WinForms.GridChart
         Public Property OLAPExport As New TOLAPExport
         Public ReadOnly Property OLAPGridSettings As New TOLAPGridSettingsChart Implements TOLAPControlGeneral(Of TOLAPPivotAppearanceChart, TOLAPGridSettingsChart, TOLAPControlSettingsChart).OLAPGridSettings
         Public ReadOnly Property OLAPPivotAppearance As New TOLAPPivotAppearanceChart Implements TOLAPControlGeneral(Of TOLAPPivotAppearanceChart, TOLAPGridSettingsChart, TOLAPControlSettingsChart).OLAPPivotAppearance
-
-        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
-        End Sub
 
     End Class
 

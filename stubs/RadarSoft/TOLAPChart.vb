@@ -7,67 +7,17 @@ Imports RadarSoft.WinForms.Desktop
 Namespace RadarSoft.WinForms.GridChart
 
     Partial Public Class TOLAPChart
-        Inherits System.Windows.Forms.UserControl
+        Inherits TOLAPPivotControl
 
-        Private ReadOnly _Pivot As New TPivotCore
-        Private ReadOnly _Toolbox As TToolbox
         Private ReadOnly _View As New TBarView With {.Dock = DockStyle.Fill}
 
         Public Sub New()
-            Controls.Add(_View)
-            _Toolbox = New TToolbox(_Pivot, Me)
-            AddHandler _Pivot.LayoutChanged, Sub()
-                                                 _View.Table = _Pivot.BuildTable(False)
-                                                 _View.Invalidate()
-                                             End Sub
+            AddView(_View)
         End Sub
 
-        <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-        Public Property Cube As TOLAPCube
-            Get
-                Return _Pivot.Cube
-            End Get
-            Set(ByVal value As TOLAPCube)
-                _Pivot.Cube = value
-            End Set
-        End Property
-
-        <Browsable(False)>
-        Public ReadOnly Property Dimensions As TDimensions
-            Get
-                Return _Pivot.Dimensions
-            End Get
-        End Property
-
-        <Browsable(False)>
-        Public ReadOnly Property Measures As TMeasures
-            Get
-                Return _Pivot.Measures
-            End Get
-        End Property
-
-        <Browsable(False)>
-        Public ReadOnly Property CubeStructureTree As TreeView
-            Get
-                Return _Toolbox.Tree
-            End Get
-        End Property
-
-        Public Property ShowToolbox As Boolean
-            Get
-                Return _Toolbox.Shown
-            End Get
-            Set(ByVal value As Boolean)
-                _Toolbox.Shown = value
-            End Set
-        End Property
-
-        Public Sub BeginUpdate()
-            _Pivot.BeginUpdate()
-        End Sub
-
-        Public Sub EndUpdate()
-            _Pivot.EndUpdate()
+        Protected Overrides Sub ShowFigures()
+            _View.Table = _Pivot.BuildTable(False)
+            _View.Invalidate()
         End Sub
 
         Public Sub Pivoting(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
@@ -78,24 +28,8 @@ Namespace RadarSoft.WinForms.GridChart
             _Pivot.PivotingFirst(Hierarchy, Area)
         End Sub
 
-        Public Sub PivotingLast(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
-            _Pivot.PivotingLast(Hierarchy, Area)
-        End Sub
-
-        Public Sub PivotingOut(ByVal Hierarchy As THierarchy, ByVal Area As TLayoutArea)
-            _Pivot.PivotingOut(Hierarchy, Area)
-        End Sub
-
-        Public Sub PivotingOut(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
+        Public Overloads Sub PivotingOut(ByVal Measure As TMeasure, ByVal Area As TLayoutArea)
             _Pivot.PivotingOut(Measure, Area)
-        End Sub
-
-        Public Sub SaveAsXml(ByVal FileName As String)
-            _Toolbox.Save(FileName)
-        End Sub
-
-        Public Sub LoadDockFrom(ByVal FileName As String)
-            _Toolbox.LoadFrom(FileName)
         End Sub
 
     End Class

@@ -5,7 +5,6 @@ Imports RadarSoft.Common
 Namespace RadarSoft.WinForms.Grid
 
     Partial Public Class TOLAPGrid
-        Implements System.ComponentModel.ISupportInitialize
 
         Public Property AllowEndUserDocking As Boolean
         Public Property AllowEndUserSplitting As Boolean
@@ -16,12 +15,6 @@ Namespace RadarSoft.WinForms.Grid
         Public Property OLAPExport As New TOLAPExport
         Public Property OLAPGridSettings As New TOLAPGridBaseSettings
         Public Property OLAPPivotAppearance As New TOLAPPivotAppearance
-
-        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
-        End Sub
 
     End Class
 
