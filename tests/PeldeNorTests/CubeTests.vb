@@ -50,23 +50,6 @@ Public Class CubeTests
         Directory.Delete(strFolder, True)
     End Sub
 
-    ''' <summary>Runs the action while closing every dialog it opens; returns each dialog's texts.</summary>
-    Private Shared Function Dialogs(action As Action) As List(Of String)
-        Dim lstTexts As New List(Of String)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                         Dim fldText = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                         lstTexts.Add(If(fldText?.GetValue(f), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
-                                         f.Close()
-                                     Next
-                                 End Sub
-            tmr.Start()
-            action()
-        End Using
-        Return lstTexts
-    End Function
-
     Private Shared Function CallPrivate(frmOn As frmMain, strName As String, ParamArray args() As Object) As Object
         Return GetType(frmMain).GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmOn, args)
     End Function

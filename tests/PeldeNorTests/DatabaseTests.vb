@@ -65,25 +65,6 @@ Public Class DatabaseTests
         Return dicItems
     End Function
 
-    ''' <summary>Runs the action while closing every dialog it opens; returns each dialog's texts.</summary>
-    Private Shared Function Dialogs(action As Action) As List(Of String)
-        Dim lstTexts As New List(Of String)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If f.Modal Then
-                                             Dim fldText = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                             lstTexts.Add(f.Text & ": " & If(fldText?.GetValue(f), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
-                                             f.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            action()
-        End Using
-        Return lstTexts
-    End Function
-
     <Fact>
     Public Sub ExportsListItemsToDatabase()
         strFullAccessFilePath = Path.Combine(strFolder, "Tasks.mdb")
@@ -110,42 +91,6 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub RunStatisticsStartsTheStatisticsProgramOnTheFile()
-        Directory.CreateDirectory(Path.Combine(strFolder, "My Lists"))
-        strFullAccessFilePath = strFolder & "\My Lists\Tasks.mdb"
-        strFullRegistryPath = SITE & "/Tasks"
-        Bit64App = True
-
-        Assert.Empty(Dialogs(Sub()
-                                 Dim objSelected As cSharePointFields = Nothing
-                                 subFillDataToDB(ReadList("Tasks", objSelected), objSelected, New ZenneRix.ProgBarPlus, New Label, True)
-                             End Sub))
-
-        ' The Statistics program of the Manager's folder runs with "<key>|<path>|", spaces encoded.
-        Dim strArgs As String() = Nothing, intPid As Integer
-        For intTry = 1 To 50
-            For Each strProc In Directory.GetDirectories("/proc").Where(Function(d) IsNumeric(Path.GetFileName(d)))
-                Dim strLine = ""
-                Try
-                    strLine = File.ReadAllText(strProc & "/cmdline")
-                Catch ex As IOException
-                End Try
-                If strLine.Contains("PeldeNorSharePointOLAPStatistics64.exe" & vbNullChar) AndAlso strLine.Contains(strFolder) Then
-                    strArgs = strLine.TrimEnd(vbNullChar).Split(vbNullChar)
-                    intPid = CInt(Path.GetFileName(strProc))
-                End If
-            Next
-            If strArgs IsNot Nothing Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.NotNull(strArgs)
-        Process.GetProcessById(intPid).Kill()
-        Assert.Equal("http_//db.test/sites/a/tasks|" & strFolder & "\My*_*Lists\Tasks.mdb|", strArgs.Last())
-        Assert.Equal(2, fncReturnDBRecordset("SELECT * FROM tblTable").Rows.Count)
-        subCloseConnection()
-    End Sub
-
-    <Fact>
     Public Sub ListWithoutItemsSaysSo()
         strFullAccessFilePath = Path.Combine(strFolder, "Empty.mdb")
 
@@ -154,7 +99,7 @@ Public Class DatabaseTests
                                      subFillDataToDB(ReadList("Empty", objSelected), objSelected, New ZenneRix.ProgBarPlus, New Label, True)
                                  End Sub)
 
-        Assert.Equal({"PeldeNor OLAP for SharePoint: This particular SharePoint list has no items!"}, lstDialogs)
+        Assert.Equal({"This particular SharePoint list has no items!"}, lstDialogs)
         ' The file is made all the same, with its columns and no rows.
         Dim dt = fncReturnDBRecordset("SELECT * FROM tblTable")
         subCloseConnection()

@@ -48,19 +48,6 @@ Public Class EndToEndTests
         File.Delete(strSiteFile)
     End Sub
 
-    ''' <summary>Runs the action while closing every dialog it opens.</summary>
-    Private Shared Sub CloseDialogs(action As Action)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                         f.Close()
-                                     Next
-                                 End Sub
-            tmr.Start()
-            action()
-        End Using
-    End Sub
-
     ''' <summary>The arguments of the Statistics program that the Manager started; the process is ended.</summary>
     Private Shared Function StartedStatisticsArguments() As String
         For intTry = 1 To 50
@@ -95,7 +82,7 @@ Public Class EndToEndTests
         For Each strMeasure In strMeasures
             colMeasure.dicList.Add(New PeldeNor.OLAP.SharePoint.Statistics.cViewField With {.DisplayName = strMeasure}, strMeasure)
         Next
-        CloseDialogs(Sub() frmStatistics.ShowReportGridDynamic(colHierarchy, colMeasure, False))
+        Assert.Empty(Dialogs(Sub() frmStatistics.ShowReportGridDynamic(colHierarchy, colMeasure, False)))
         Return GridLines()
     End Function
 
@@ -113,13 +100,13 @@ Public Class EndToEndTests
                 If .GetText(r, 0) = "Hours" Then .SetText(r, 4, "Sum")
             Next
         End With
-        CloseDialogs(Sub() frmManager.btnRunStatistics.PerformClick())
+        Assert.Empty(Dialogs(Sub() frmManager.btnRunStatistics.PerformClick()))
         Dim strArgs = StartedStatisticsArguments()
         Assert.NotNull(strArgs)
 
         ' The Statistics program, on the arguments it was started with.
         Dim arrArgs = Split(strArgs, "|")
-        CloseDialogs(Sub() frmStatistics.subLoadDB(frmStatistics.DecodeParameterFriendly(arrArgs(1)), frmStatistics.DecodeParameterFriendly(arrArgs(0))))
+        Assert.Empty(Dialogs(Sub() frmStatistics.subLoadDB(frmStatistics.DecodeParameterFriendly(arrArgs(1)), frmStatistics.DecodeParameterFriendly(arrArgs(0)))))
 
         Assert.Equal({"Items (Count)", "Hours (Sum)", "Total (Sum)"}, frmStatistics.TolapGrid1.Measures.Select(Function(m) m.DisplayName))
         Assert.Equal({"Place", "Fields", "Due", "Measures"}, frmStatistics.TolapGrid1.CubeStructureTree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
