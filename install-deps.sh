@@ -4,7 +4,7 @@
 set -euo pipefail
 packages=(mono-runtime mono-devel libmono-system-windows-forms4.0-cil libmono-system-data4.0-cil
   libmono-sqlite4.0-cil libmono-system-runtime-serialization4.0-cil libmono-system-xml-linq4.0-cil
-  libmono-system-runtime4.0-cil libsqlite3-0 xvfb xauth imagemagick)
+  libmono-system-runtime4.0-cil libsqlite3-0 xvfb xauth)
 missing=()
 for p in "${packages[@]}"; do
   dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p")
