@@ -69,6 +69,7 @@ Module mRegistry
                 ' The registry value kind is inferred from the runtime type of Value, for example
                 ' a String is stored as a string and an Integer as a DWORD.
                 WriteKey.SetValue(ValueName, Value)
+                WriteKey.Close()
                 AstCurrentCodeLineStepID = 250
 
                 WriteToRegistry = True

@@ -67,6 +67,14 @@ Public Class EndToEndTests
         Return Nothing
     End Function
 
+    ''' <summary>The list's choice in Mono's registry file, where the Statistics process that the Manager starts reads it.</summary>
+    Private Shared Function FieldsInRegistryFile() As String
+        Dim strFile = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "registry", "CurrentUser",
+                                   ("Software\PeldeNor\OSS\" & EncodeFolderPath(SITE & "/Jobs")).Replace("\", "/").ToLower(), "values.xml")
+        If Not File.Exists(strFile) Then Return Nothing
+        Return Xml.Linq.XDocument.Load(strFile).Root.Elements("value").Where(Function(v) CStr(v.Attribute("name")) = "Fields").Select(Function(v) v.Value).FirstOrDefault()
+    End Function
+
     Private Function GridLines() As String()
         Dim dgv = frmStatistics.TolapGrid1.Controls.OfType(Of DataGridView)().Single()
         Dim lst As New List(Of String)
@@ -103,6 +111,9 @@ Public Class EndToEndTests
         Assert.Empty(Dialogs(Sub() frmManager.btnRunStatistics.PerformClick()))
         Dim strArgs = StartedStatisticsArguments()
         Assert.NotNull(strArgs)
+        ' The Manager's own save of the choice is on disk before the Statistics process reads it.
+        Assert.Contains("Hours;Hours;Number;Sum", ReadFieldsFromRegistry(SITE & "/Jobs"))
+        Assert.Equal(ReadFieldsFromRegistry(SITE & "/Jobs"), FieldsInRegistryFile())
 
         ' The Statistics program, on the arguments it was started with.
         Dim arrArgs = Split(strArgs, "|")
