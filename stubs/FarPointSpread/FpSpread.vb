@@ -228,11 +228,21 @@ Namespace FarPoint.Win.Spread
             End Select
         End Function
 
-        ' A tick or a pick is committed at once, as the user makes it.
-        Private Sub Grid_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles Grid.CurrentCellDirtyStateChanged
-            If Grid.IsCurrentCellDirty AndAlso (TypeOf Grid.CurrentCell Is DataGridViewCheckBoxCell OrElse TypeOf Grid.CurrentCell Is DataGridViewComboBoxCell) Then
-                Grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
-            End If
+        ' A tick or a pick is committed at once, as the user makes it, and the cell leaves edit mode
+        ' (Mono's grid raises no CurrentCellDirtyStateChanged): a click on a tick box has toggled it here.
+        Private Sub Grid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grid.CellContentClick
+            If TypeOf Grid.CurrentCell Is DataGridViewCheckBoxCell Then Grid.EndEdit()
+        End Sub
+
+        Private Sub Grid_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles Grid.EditingControlShowing
+            Dim combo As ComboBox = TryCast(e.Control, ComboBox)
+            If combo Is Nothing Then Return
+            RemoveHandler combo.SelectionChangeCommitted, AddressOf Picked
+            AddHandler combo.SelectionChangeCommitted, AddressOf Picked
+        End Sub
+
+        Private Sub Picked(sender As Object, e As EventArgs)
+            Grid.EndEdit()
         End Sub
 
         ' A drop-down opens on the first click.

@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports FarPoint.Win.Spread.CellType
 Imports Microsoft.Win32
@@ -122,26 +123,44 @@ Public Class FieldGridTests
         AssertCounts(3)
     End Sub
 
+    ''' <summary>A click of the user's: the button pressed and let go at a point of the control's window.</summary>
+    Private Shared Sub Click(ctl As Control, pt As Point)
+        For Each intMessage In {&H201, &H202} ' WM_LBUTTONDOWN, WM_LBUTTONUP
+            Dim msg = Message.Create(ctl.Handle, intMessage, New IntPtr(If(intMessage = &H201, 1, 0)), New IntPtr((pt.Y << 16) Or pt.X))
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {msg})
+            Application.DoEvents()
+        Next
+    End Sub
+
+    Private Sub ClickCell(intRow As Integer, intColumn As Integer)
+        Dim rc = Grid().GetCellDisplayRectangle(intColumn, intRow, False)
+        Click(Grid(), New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2))
+    End Sub
+
     <Fact>
     Public Sub TickAndPickInTheGridAreWhatSaveConfigKeeps()
         OpenList()
         AssertCounts(0)
-        Dim r = Row("Cost")
 
-        Grid().Rows(r).Cells(3).Value = True
-        Assert.Equal("True", Sheet.GetText(r, 3))
-        Assert.Equal(Color.Khaki, Sheet.Cells(r, 0).BackColor)
-        AssertCounts(1)
-        Grid().Rows(r).Cells(4).Value = "Max"
-        Assert.Equal("Max", Sheet.GetText(r, 4))
+        ClickCell(Row("Cost"), 3)
+        ClickCell(Row("Hours"), 3)
+        Assert.Equal({"True", "True"}, {Sheet.GetText(Row("Cost"), 3), Sheet.GetText(Row("Hours"), 3)})
+        Assert.Equal(Color.Khaki, Sheet.Cells(Row("Cost"), 0).BackColor)
+        AssertCounts(2)
+        ' The measure's drop-down opens on a click, and "Max" is clicked in its list.
+        ClickCell(Row("Cost"), 4)
+        Dim combo = DirectCast(Grid().EditingControl, ComboBox)
+        Assert.True(combo.DroppedDown)
+        Dim lstDropDown = DirectCast(GetType(ComboBox).GetField("listbox_ctrl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(combo), Control)
+        Click(lstDropDown, New Point(5, combo.Items.IndexOf("Max") * combo.ItemHeight + combo.ItemHeight \ 2))
+        Assert.Equal("Max", Sheet.GetText(Row("Cost"), 4))
+        Assert.False(Grid().IsCurrentCellInEditMode)
 
         Main.cmdSave.PerformClick()
         OpenList()
-        r = Row("Cost")
-        Assert.Equal({"True", "Max"}, {Sheet.GetText(r, 3), Sheet.GetText(r, 4)})
-        Assert.Equal(Color.Khaki, Sheet.Cells(r, 0).BackColor)
-        Assert.Equal("False", Sheet.GetText(Row("Hours"), 3))
-        AssertCounts(1)
+        Assert.Equal({"True", "Max"}, {Sheet.GetText(Row("Cost"), 3), Sheet.GetText(Row("Cost"), 4)})
+        Assert.Equal({"True", "False"}, {Sheet.GetText(Row("Hours"), 3), Sheet.GetText(Row("Due"), 3)})
+        AssertCounts(2)
     End Sub
 
     <Fact>
