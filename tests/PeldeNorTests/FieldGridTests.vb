@@ -159,6 +159,7 @@ Public Class FieldGridTests
         Main.cmdSave.PerformClick()
         OpenList()
         Assert.Equal({"True", "Max"}, {Sheet.GetText(Row("Cost"), 3), Sheet.GetText(Row("Cost"), 4)})
+        Assert.Equal(Color.Khaki, Sheet.Cells(Row("Cost"), 0).BackColor)
         Assert.Equal({"True", "False"}, {Sheet.GetText(Row("Hours"), 3), Sheet.GetText(Row("Due"), 3)})
         AssertCounts(2)
     End Sub
