@@ -69,7 +69,7 @@ GestionErreur:
 190:                objSharePointField = New cSharePointField
 200:                With objSharePointField
 
-210:                    If varArray(lngCounter, 3) = "" Then varArray(lngCounter, 3) = 0
+210:                    If CStr(varArray(lngCounter, 3)) = "" Then varArray(lngCounter, 3) = 0
 
 220:                    bolIncludeInRequest = CBool(varArray(lngCounter, 3))
 230:                    If bolIncludeInRequest Then

@@ -387,6 +387,7 @@ ExitIt:
 trap:
 840:
         modErrorHandling.subGlobalErrorHandler(Err.Description + vbNewLine + CStr(intRec), Err.Number, Erl(), "fMain.GetDataToDB")
+        Resume ExitIt
 
     End Sub
 
@@ -920,6 +921,9 @@ trap:
 270:
                 End With
             End If
+        Else
+275:
+            dlgCustomFlds.Dispose()
 280:
         End If
 290:

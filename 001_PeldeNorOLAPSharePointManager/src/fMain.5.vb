@@ -58,6 +58,8 @@ Partial Public Class fMain
 420:                UpdateStatus(True)
                 End With
             End If
+        Else
+430:        objNewFormula.Dispose()
         End If
 460:    Exit Sub
 ' Erl returns the numbered label of the failing statement, so keep statement numbers unique when
@@ -192,6 +194,8 @@ L0:
 790:                    .SetText(e.Row, 5, strReturnList)
                     End With
                 End If
+            Else
+800:            objNewDimension.Dispose()
             End If
         ElseIf InStr(Value, "CALCULATED") > 0 Then
 
@@ -296,6 +300,8 @@ L0:
                     End With
                 End If
 
+            Else
+1620:           objNewCalcFormula.Dispose()
             End If
 
         End If
@@ -499,6 +505,7 @@ L0:
 350:    Exit Sub
 L0:
 360:    subGlobalErrorHandler(Err.Description, Err.Number, Erl, "fMain.cmdSave_Click")
+370:    blnProcessing = False
 
     End Sub
     ''' <summary>

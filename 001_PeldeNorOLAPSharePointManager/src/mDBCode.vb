@@ -87,7 +87,7 @@ Module mDBCode
     End Function 'DB Data Type - Import Module, Purpose: This function returns the DB Data Type for the the sharepoint data type
 
     ''' <summary>
-    ''' Writes every row of dbTable through da and returns False when Update raised an error. An
+    ''' Writes every row of dbTable through da; an error that Update raised is reported and gives False. An
     ''' empty table returns True and leaves da untouched. Past that check, da is disposed on every
     ''' path. When the last row was an insert, strID receives its counter.
     ''' </summary>
@@ -117,6 +117,7 @@ ByRef dbTable As DataTable, ByRef da As OleDb.OleDbDataAdapter, Optional ByRef s
 
         If Err.Number <> 0 Then
             fncUpdateDataInDBTable = False
+            Call subGlobalErrorHandler(Err.Description, Err.Number, Erl(), "DB.fncUpdateDataInDBTable")
         Else
             Err.Clear()
         End If
@@ -285,6 +286,9 @@ L0:
 
         blnResult = False
 
+        ' The shared connection is closed, so the file is not kept locked for the next export.
+        Call subCloseConnection()
+
         Call subGlobalErrorHandler(Err.Description, Err.Number, Erl(), "DBHelper.FillData")
 
 
@@ -338,7 +342,7 @@ L0:
     End Function 'Execute SQL - Ticket Database, Purpose: This function executes the SQLs and loads the recordset to
 
     ''' <summary>
-    ''' Opens adcConnection from fncGetConnection. When the connection string is empty,
+    ''' Closes any open adcConnection and opens it anew from fncGetConnection. When the connection string is empty,
     ''' adcConnection is left Nothing.
     ''' </summary>
     Public Sub subSetupConnection()
@@ -350,6 +354,10 @@ L0:
         On Error GoTo L1
 
         Dim strConnection As String = ""
+
+        ' A connection still open from an earlier call is closed, and a new one is opened on the
+        ' current file.
+        Call subCloseConnection()
 
         If adcConnection Is Nothing Then
 
@@ -387,7 +395,7 @@ L0: 'Added for error during file write
 L1:
 
         ' Only these two error numbers are retried, and only on the first failure.
-        If (Err.Number = 2147467259 Or Err.Number = -2147418113) And intNOR = 0 Then
+        If (Err.Number = -2147467259 Or Err.Number = -2147418113) And intNOR = 0 Then
             intNOR = intNOR + 1
             Err.Clear()
             GoTo L0
@@ -752,6 +760,9 @@ L0:
         Return blnReturn
 
 L0:
+
+        ' The connection is closed, so the file is not kept locked.
+        If Not cn Is Nothing Then cn.Close()
 
         ' A failure whose message names the ACE 12.0 provider shows the help article instead of
         ' going to the generic handler.

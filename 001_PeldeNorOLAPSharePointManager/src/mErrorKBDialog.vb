@@ -34,6 +34,7 @@ Public Module mErrorKBDialog
             .KB_URL = strKBURL
             .HTMLFromString(strKBURL)
             .ShowDialog()
+            .Dispose()
         End With
 
         objError = Nothing

@@ -98,7 +98,7 @@ Public Class cSelectedFields
             Next
 460:
         End If
-470:    strTotal = "SELECT [ItemID], " & strFieldsPart & " FROM tblTable"
+470:    strTotal = "SELECT [ItemID]" & If(strFieldsPart = "", "", ", " & strFieldsPart) & " FROM tblTable"
         FromString = strTotal
 480:    l_oSelectedField = Nothing
 490:    Exit Function

@@ -147,6 +147,7 @@ Module mRegistry
                     ' A missing value gives Nothing, which CStr turns into "", so a missing value
                     ' and an empty string value look the same.
                     ReadFromRegistry = CStr(VbSubKey.GetValue(ValueName))
+                    VbSubKey.Close()
                     AstCurrentCodeLineStepID = 210
                 End If
                 AstCurrentCodeLineStepID = 220
@@ -193,6 +194,7 @@ Module mRegistry
         ' Unlike the other two functions, an unmatched hive throws here and reaches the caller.
         SubKey = MainKey.OpenSubKey(Key)
         If Not SubKey Is Nothing Then
+            SubKey.Close()
             Return True
         Else
             Return False

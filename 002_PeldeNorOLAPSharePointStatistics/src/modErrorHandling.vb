@@ -10,13 +10,15 @@ Module modErrorHandling
   ''' </summary>
   Public Sub subGlobalErrorHandler(ByVal strErrorDescription As String, ByVal intErrorNumber As Long, ByVal intErrorLine As Integer, ByVal strSubRoutine As String)
     Dim strError As String
+    ' Read before On Error clears the caller's error.
+    Dim strSource As String = Err.Source
 
     On Error GoTo E1
     Err.Clear()
     strError = "PeldeNor OLAP Statistics for Sharepoint: " & fncAppVersion() & vbCrLf
     strError &= ("At Line: " & intErrorLine & vbCrLf)
     strError &= ("In Function: " & strSubRoutine & vbCrLf)
-    strError &= ("Source: " & Err.Source & vbCrLf)
+    strError &= ("Source: " & strSource & vbCrLf)
     strError &= ("Exception Number: " & intErrorNumber & vbCrLf)
     strError &= ("Exception Description: " & strErrorDescription & vbCrLf)
     strError &= "OS:" & My.Computer.Info.OSVersion & " (" & My.Computer.Info.OSPlatform & ")" & vbCrLf & vbCrLf

@@ -124,6 +124,9 @@ Public Class CubeTests
         Assert.StartsWith("2023|Quarter 4|", lines(1))
         Assert.EndsWith("|24|18|1", lines(1))
         Assert.Equal(7, lines.Length)
+
+        ' A choice of composite rows alone selects the key only.
+        Assert.Equal("SELECT [ItemID] FROM tblTable", New cSelectedFields().FromString("Place;Place;Text;None;COMPOSITE(Region,Town|Region,Town)"))
     End Sub
 
     <Fact>

@@ -149,5 +149,10 @@ Public Class SharePointTests
         Dim objRead As New cSharePointFields
         objRead.FromString(objChoice.ToStringRecord())
         Assert.Equal(FieldType.Number, objRead.dicList("Hours").FieldType)
+
+        ' The table ToArray gives, with its flag as a number (-1), reads back as it stands.
+        Dim objBack As New cSharePointFields
+        Assert.Empty(Dialogs(Sub() objBack.FromArray(objRead.ToArray(), objRead)))
+        Assert.Equal(objChoice.ToStringRecord(), objBack.ToStringRecord())
     End Sub
 End Class
