@@ -359,11 +359,7 @@ L0:
         ' current file.
         Call subCloseConnection()
 
-        If adcConnection Is Nothing Then
-
-            strConnection = fncGetConnection()
-
-        End If
+        strConnection = fncGetConnection()
 
 
 ' Retry target for the open below.
