@@ -499,13 +499,13 @@ Partial Class frmMain
         Me.TolapGrid1.OLAPDockSettings.MouseOverView.Shadow.Offset = New System.Drawing.Point(0, 0)
         Me.TolapGrid1.OLAPDockSettings.MouseOverView.Shadow.Positions = New Single() {0.0!, 1.0!}
         Me.TolapGrid1.OLAPDockSettings.MouseOverView.TextGap = New System.Windows.Forms.Padding(2)
-        Me.InitializeComponentPart2()
-        Me.InitializeComponentPart3()
-        Me.InitializeComponentPart4()
-        Me.InitializeComponentPart5()
-        Me.InitializeComponentPart6()
-        Me.InitializeComponentPart7()
-        Me.InitializeComponentPart8()
+        Me.InitializeGridDockAndExport()
+        Me.InitializeGridAppearance()
+        Me.InitializeChartSettings()
+        Me.InitializeChartControlAndDock()
+        Me.InitializeChartExport()
+        Me.InitializeChartAppearance()
+        Me.InitializeMenuAndToolbar()
 
     End Sub
 

@@ -5,7 +5,7 @@ Partial Class frmMain
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart7()
+    Private Sub InitializeChartAppearance()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Dim TSettingsSelect1 As RadarSoft.Common.TSettingsSelect = New RadarSoft.Common.TSettingsSelect
         Dim TLines3D1 As RadarSoft.Common.TLines3D = New RadarSoft.Common.TLines3D

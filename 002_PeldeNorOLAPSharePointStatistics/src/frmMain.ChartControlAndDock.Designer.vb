@@ -5,7 +5,7 @@ Partial Class frmMain
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart5()
+    Private Sub InitializeChartControlAndDock()
         Dim TSettings1 As RadarSoft.Common.TSettings = New RadarSoft.Common.TSettings()
         Dim TLines3D1 As RadarSoft.Common.TLines3D = New RadarSoft.Common.TLines3D()
         Dim TLines3D2 As RadarSoft.Common.TLines3D = New RadarSoft.Common.TLines3D()

@@ -17,7 +17,7 @@ Partial Public Class frmMain
     ''' the contents of this method with the code editor.
     '''</summary>
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeChartSettings()
         Dim LinesGrid1 As New RadarSoft.Common.TLines3D
         Dim LinesGrid2 As New RadarSoft.Common.TLines3D
         Dim setSettingDirectedArbitrary1 As New RadarSoft.CommonChart.TSettingDirectedArbitrary

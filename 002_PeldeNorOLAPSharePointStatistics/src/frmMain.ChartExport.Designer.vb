@@ -5,7 +5,7 @@ Partial Class frmMain
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart6()
+    Private Sub InitializeChartExport()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Dim TDockPanelTabSettings1 As RadarSoft.Common.TDockPanelTabSettings = New RadarSoft.Common.TDockPanelTabSettings()
         Dim TLines3D20 As RadarSoft.Common.TLines3D = New RadarSoft.Common.TLines3D()

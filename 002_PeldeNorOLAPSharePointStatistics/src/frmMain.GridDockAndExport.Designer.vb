@@ -2,7 +2,7 @@ Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeGridDockAndExport()
 
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Dim TDockPanelCaptionSettings1 As RadarSoft.Common.TDockPanelCaptionSettings = New RadarSoft.Common.TDockPanelCaptionSettings()

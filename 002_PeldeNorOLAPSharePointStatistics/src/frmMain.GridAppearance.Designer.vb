@@ -5,7 +5,7 @@ Partial Class frmMain
     'Для ее изменения используйте конструктор форм Windows Form.  
     'Не изменяйте ее в редакторе исходного кода.
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializeGridAppearance()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Dim TSettings1 As RadarSoft.Common.TSettings = New RadarSoft.Common.TSettings
         Dim TLines3D1 As RadarSoft.Common.TLines3D = New RadarSoft.Common.TLines3D
