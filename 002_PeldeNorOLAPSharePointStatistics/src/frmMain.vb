@@ -75,10 +75,10 @@ Partial Public Class frmMain
 110:        strFullDB = Command()
 120:        If strFullDB <> "" Then
 130:            arrParams = Split(strFullDB, "|")
-140:            strList = DecodeParameterFriendly(fNZ(arrParams(0), vbChar, False))
+140:            strList = DecodeParameterFriendly(fNZ(arrParams(0), VariantType.Char, False))
             ' Element 0 is the list name and element 1 the database path; a command line without "|"
             ' lacks the path.
-150:            strFullDB = DecodeParameterFriendly(fNZ(If(UBound(arrParams) >= 1, arrParams(1), ""), vbChar, False))
+150:            strFullDB = DecodeParameterFriendly(fNZ(If(UBound(arrParams) >= 1, arrParams(1), ""), VariantType.Char, False))
 160:            If strFullDB = "" Or strList = "" Then
 170:                MsgBox("Please run this statistics tool from the Manager dialog!", vbCritical)
 180:            Else

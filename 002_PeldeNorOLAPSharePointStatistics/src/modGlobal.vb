@@ -5,9 +5,6 @@ Module modGlobal
   Public Const COLUMN_SEPARATOR As String = ";"
   Public Const ROW_SEPARATOR As String = vbCrLf
 
-  ' The VariantType that fNZ reads its values as text by (VB's constants have none for Char).
-  Public Const vbChar As VariantType = VariantType.Char
-
   Public Const STRPRODUCTNAME As String = "PeldeNor OLAP Statistics for Sharepoint"
 
   Public strCalculatedTAG As String = "CALCULATED"
