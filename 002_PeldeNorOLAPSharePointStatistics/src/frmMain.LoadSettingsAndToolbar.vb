@@ -36,8 +36,8 @@ Partial Public Class frmMain
             ' their option values. A stored number outside the expected range is not checked here.
             .OLAPExport.Skin = CInt(ReadGridSettings("Skin"))
 
-            .OLAPExport.Options.Author = CStr(ReadGridSettings("Author"))
-            .OLAPExport.Options.Title = CStr(ReadGridSettings("Title"))
+            .OLAPExport.Options.Author = ReadGridSettings("Author")
+            .OLAPExport.Options.Title = ReadGridSettings("Title")
 
 
             .OLAPExport.Options.PageOrientation = CInt(ReadGridSettings("PageOrientation"))
@@ -57,42 +57,42 @@ Partial Public Class frmMain
             .OLAPExport.Options.CellCaptionView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellCaptionView.BorderColor")))
             ' Keep this value name spelled as it is. It must match the name the setting was saved
             ' under, even though the other views use "Font".
-            .OLAPExport.Options.CellCaptionView.Font = GetFontFromString(CStr(ReadGridSettings("CellCaptionView.font")))
+            .OLAPExport.Options.CellCaptionView.Font = GetFontFromString(ReadGridSettings("CellCaptionView.font"))
             .OLAPExport.Options.CellCaptionView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellCaptionView.ForeColor")))
 
             .OLAPExport.Options.CellDataTotalView.AlignLine = CInt(ReadGridSettings("CellDataTotalView.AlignLine"))
             .OLAPExport.Options.CellDataTotalView.AlignText = CInt(ReadGridSettings("CellDataTotalView.AlignText"))
             .OLAPExport.Options.CellDataTotalView.Background = Color.FromArgb(CInt(ReadGridSettings("CellDataTotalView.Background")))
             .OLAPExport.Options.CellDataTotalView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellDataTotalView.BorderColor")))
-            .OLAPExport.Options.CellDataTotalView.Font = GetFontFromString(CStr(ReadGridSettings("CellDataTotalView.Font")))
+            .OLAPExport.Options.CellDataTotalView.Font = GetFontFromString(ReadGridSettings("CellDataTotalView.Font"))
             .OLAPExport.Options.CellDataTotalView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellDataTotalView.ForeColor")))
 
             .OLAPExport.Options.CellDataView.AlignLine = CInt(ReadGridSettings("CellDataView.AlignLine"))
             .OLAPExport.Options.CellDataView.AlignText = CInt(ReadGridSettings("CellDataView.AlignText"))
             .OLAPExport.Options.CellDataView.Background = Color.FromArgb(CInt(ReadGridSettings("CellDataView.Background")))
             .OLAPExport.Options.CellDataView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellDataView.BorderColor")))
-            .OLAPExport.Options.CellDataView.Font = GetFontFromString(CStr(ReadGridSettings("CellDataView.Font")))
+            .OLAPExport.Options.CellDataView.Font = GetFontFromString(ReadGridSettings("CellDataView.Font"))
             .OLAPExport.Options.CellDataView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellDataView.ForeColor")))
 
             .OLAPExport.Options.CellGroupView.AlignLine = CInt(ReadGridSettings("CellGroupView.AlignLine"))
             .OLAPExport.Options.CellGroupView.AlignText = CInt(ReadGridSettings("CellGroupView.AlignText"))
             .OLAPExport.Options.CellGroupView.Background = Color.FromArgb(CInt(ReadGridSettings("CellGroupView.Background")))
             .OLAPExport.Options.CellGroupView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellGroupView.BorderColor")))
-            .OLAPExport.Options.CellGroupView.Font = GetFontFromString(CStr(ReadGridSettings("CellGroupView.Font")))
+            .OLAPExport.Options.CellGroupView.Font = GetFontFromString(ReadGridSettings("CellGroupView.Font"))
             .OLAPExport.Options.CellGroupView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellGroupView.ForeColor")))
 
             .OLAPExport.Options.CellMemberTotalView.AlignLine = CInt(ReadGridSettings("CellMemberTotalView.AlignLine"))
             .OLAPExport.Options.CellMemberTotalView.AlignText = CInt(ReadGridSettings("CellMemberTotalView.AlignText"))
             .OLAPExport.Options.CellMemberTotalView.Background = Color.FromArgb(CInt(ReadGridSettings("CellMemberTotalView.Background")))
             .OLAPExport.Options.CellMemberTotalView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellMemberTotalView.BorderColor")))
-            .OLAPExport.Options.CellMemberTotalView.Font = GetFontFromString(CStr(ReadGridSettings("CellMemberTotalView.Font")))
+            .OLAPExport.Options.CellMemberTotalView.Font = GetFontFromString(ReadGridSettings("CellMemberTotalView.Font"))
             .OLAPExport.Options.CellMemberTotalView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellMemberTotalView.ForeColor")))
 
             .OLAPExport.Options.CellMemberView.AlignLine = CInt(ReadGridSettings("CellMemberView.AlignLine"))
             .OLAPExport.Options.CellMemberView.AlignText = CInt(ReadGridSettings("CellMemberView.AlignText"))
             .OLAPExport.Options.CellMemberView.Background = Color.FromArgb(CInt(ReadGridSettings("CellMemberView.Background")))
             .OLAPExport.Options.CellMemberView.BorderColor = Color.FromArgb(CInt(ReadGridSettings("CellMemberView.BorderColor")))
-            .OLAPExport.Options.CellMemberView.Font = GetFontFromString(CStr(ReadGridSettings("CellMemberView.Font")))
+            .OLAPExport.Options.CellMemberView.Font = GetFontFromString(ReadGridSettings("CellMemberView.Font"))
             .OLAPExport.Options.CellMemberView.ForeColor = Color.FromArgb(CInt(ReadGridSettings("CellMemberView.ForeColor")))
 
 
@@ -103,8 +103,8 @@ Partial Public Class frmMain
         With TolapChart1
             .OLAPExport.Skin = CInt(ReadChartSettings("Skin"))
 
-            .OLAPExport.Options.Author = CStr(ReadChartSettings("Author"))
-            .OLAPExport.Options.Title = CStr(ReadChartSettings("Title"))
+            .OLAPExport.Options.Author = ReadChartSettings("Author")
+            .OLAPExport.Options.Title = ReadChartSettings("Title")
 
             .OLAPExport.Options.PageOrientation = CInt(ReadChartSettings("PageOrientation"))
             .OLAPExport.Options.PageBreakeMode = CInt(ReadChartSettings("PageBreakeMode"))
@@ -120,42 +120,42 @@ Partial Public Class frmMain
             .OLAPExport.Options.CellCaptionView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellCaptionView.BorderColor")))
             ' Same value name spelling as the grid's caption font. It must match the name the
             ' chart setting was saved under.
-            .OLAPExport.Options.CellCaptionView.Font = GetFontFromString(CStr(ReadChartSettings("CellCaptionView.font")))
+            .OLAPExport.Options.CellCaptionView.Font = GetFontFromString(ReadChartSettings("CellCaptionView.font"))
             .OLAPExport.Options.CellCaptionView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellCaptionView.ForeColor")))
 
             .OLAPExport.Options.CellDataTotalView.AlignLine = CInt(ReadChartSettings("CellDataTotalView.AlignLine"))
             .OLAPExport.Options.CellDataTotalView.AlignText = CInt(ReadChartSettings("CellDataTotalView.AlignText"))
             .OLAPExport.Options.CellDataTotalView.Background = Color.FromArgb(CInt(ReadChartSettings("CellDataTotalView.Background")))
             .OLAPExport.Options.CellDataTotalView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellDataTotalView.BorderColor")))
-            .OLAPExport.Options.CellDataTotalView.Font = GetFontFromString(CStr(ReadChartSettings("CellDataTotalView.Font")))
+            .OLAPExport.Options.CellDataTotalView.Font = GetFontFromString(ReadChartSettings("CellDataTotalView.Font"))
             .OLAPExport.Options.CellDataTotalView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellDataTotalView.ForeColor")))
 
             .OLAPExport.Options.CellDataView.AlignLine = CInt(ReadChartSettings("CellDataView.AlignLine"))
             .OLAPExport.Options.CellDataView.AlignText = CInt(ReadChartSettings("CellDataView.AlignText"))
             .OLAPExport.Options.CellDataView.Background = Color.FromArgb(CInt(ReadChartSettings("CellDataView.Background")))
             .OLAPExport.Options.CellDataView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellDataView.BorderColor")))
-            .OLAPExport.Options.CellDataView.Font = GetFontFromString(CStr(ReadChartSettings("CellDataView.Font")))
+            .OLAPExport.Options.CellDataView.Font = GetFontFromString(ReadChartSettings("CellDataView.Font"))
             .OLAPExport.Options.CellDataView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellDataView.ForeColor")))
 
             .OLAPExport.Options.CellGroupView.AlignLine = CInt(ReadChartSettings("CellGroupView.AlignLine"))
             .OLAPExport.Options.CellGroupView.AlignText = CInt(ReadChartSettings("CellGroupView.AlignText"))
             .OLAPExport.Options.CellGroupView.Background = Color.FromArgb(CInt(ReadChartSettings("CellGroupView.Background")))
             .OLAPExport.Options.CellGroupView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellGroupView.BorderColor")))
-            .OLAPExport.Options.CellGroupView.Font = GetFontFromString(CStr(ReadChartSettings("CellGroupView.Font")))
+            .OLAPExport.Options.CellGroupView.Font = GetFontFromString(ReadChartSettings("CellGroupView.Font"))
             .OLAPExport.Options.CellGroupView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellGroupView.ForeColor")))
 
             .OLAPExport.Options.CellMemberTotalView.AlignLine = CInt(ReadChartSettings("CellMemberTotalView.AlignLine"))
             .OLAPExport.Options.CellMemberTotalView.AlignText = CInt(ReadChartSettings("CellMemberTotalView.AlignText"))
             .OLAPExport.Options.CellMemberTotalView.Background = Color.FromArgb(CInt(ReadChartSettings("CellMemberTotalView.Background")))
             .OLAPExport.Options.CellMemberTotalView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellMemberTotalView.BorderColor")))
-            .OLAPExport.Options.CellMemberTotalView.Font = GetFontFromString(CStr(ReadChartSettings("CellMemberTotalView.Font")))
+            .OLAPExport.Options.CellMemberTotalView.Font = GetFontFromString(ReadChartSettings("CellMemberTotalView.Font"))
             .OLAPExport.Options.CellMemberTotalView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellMemberTotalView.ForeColor")))
 
             .OLAPExport.Options.CellMemberView.AlignLine = CInt(ReadChartSettings("CellMemberView.AlignLine"))
             .OLAPExport.Options.CellMemberView.AlignText = CInt(ReadChartSettings("CellMemberView.AlignText"))
             .OLAPExport.Options.CellMemberView.Background = Color.FromArgb(CInt(ReadChartSettings("CellMemberView.Background")))
             .OLAPExport.Options.CellMemberView.BorderColor = Color.FromArgb(CInt(ReadChartSettings("CellMemberView.BorderColor")))
-            .OLAPExport.Options.CellMemberView.Font = GetFontFromString(CStr(ReadChartSettings("CellMemberView.Font")))
+            .OLAPExport.Options.CellMemberView.Font = GetFontFromString(ReadChartSettings("CellMemberView.Font"))
             .OLAPExport.Options.CellMemberView.ForeColor = Color.FromArgb(CInt(ReadChartSettings("CellMemberView.ForeColor")))
 
         End With
