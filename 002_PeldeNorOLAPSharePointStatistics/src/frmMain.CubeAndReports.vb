@@ -27,10 +27,6 @@ Partial Public Class frmMain
         Dim strMeasureid As String
         Dim cMeasure As TCubeMeasure
 
-        ' Settings containing this marker anywhere are treated as composite hierarchy definitions.
-        Dim strAggregate As String = "COMPOSITE"
-        ' Settings containing this marker mark a calculated field.
-        Dim strCalculatedField As String = "CALCULATED"
 210:
 240:
 250:
@@ -90,7 +86,7 @@ Partial Public Class frmMain
 300:            If cSelectedFields.dicList.Count > 0 Then
 580:                For intCounter = 1 To cSelectedFields.dicList.Count
 590:                    cSelectedField = cSelectedFields.dicList(intCounter)
-600:                    If InStr(cSelectedField.Settings, strAggregate) > 0 Then
+600:                    If InStr(cSelectedField.Settings, strCompositeTAG) > 0 Then
 610:                        cHierarchy1 = Nothing
 620:                        cHierarchy2 = Nothing
 630:                        cHierarchy3 = Nothing
@@ -99,7 +95,7 @@ Partial Public Class frmMain
 660:
 670:
 
-680:                        strMeasureid = Replace(cSelectedField.Settings, strAggregate & "(", "")
+680:                        strMeasureid = Replace(cSelectedField.Settings, strCompositeTAG & "(", "")
 690:                        strMeasureid = Replace(strMeasureid, ")", "")
                             ' After the marker and every ")" are removed, the part before "|"
                             ' lists the level names and the part after it lists the source
@@ -184,7 +180,7 @@ Partial Public Class frmMain
 320:                    cSelectedField = cSelectedFields.dicList(intCounter)
                         ' Composite fields were already built in the pass above. Skipping them
                         ' here stops them from also becoming measures or flat hierarchies.
-                        If InStr(cSelectedField.Settings, strAggregate) = 0 Then
+                        If InStr(cSelectedField.Settings, strCompositeTAG) = 0 Then
 330:                        If cSelectedField.FieldName <> "" Then
 340:                            If Trim(cSelectedField.FunctionName) <> "" And UCase(cSelectedField.FunctionName) <> "NONE" Then
 
@@ -204,7 +200,7 @@ Partial Public Class frmMain
                                     ' measure, using tfFirst and the plain caption. Fields that
                                     ' name a function already got a measure captioned like "Amount
                                     ' (Sum)" above, so this condition prevents a second one.
-                                    If (InStr(cSelectedField.Settings, strCalculatedField) > 0 And (Trim(cSelectedField.FunctionName) = "" Or UCase(cSelectedField.FunctionName) = "NONE")) Then
+                                    If (InStr(cSelectedField.Settings, strCalculatedTAG) > 0 And (Trim(cSelectedField.FunctionName) = "" Or UCase(cSelectedField.FunctionName) = "NONE")) Then
 1110:                                   cMeasure = TolapCube1.AddMeasure(cMyTable, cSelectedField.FieldName, cSelectedField.FieldCaption)
 1120:                                   cMeasure.DefaultFormat = ""
 1130:                                   cMeasure.AggregateFunction = TFunction.tfFirst
