@@ -24,7 +24,7 @@ Partial Public Class frmMain
         Dim myAdapter As OleDbDataAdapter
         Dim cOleDBConnection As New OleDbConnection
 
-        Dim strMeasureid As String
+        Dim strCompositeDefinition As String
         Dim cMeasure As TCubeMeasure
 
 210:
@@ -64,12 +64,12 @@ Partial Public Class frmMain
 
 150:    cOleDBConnection.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strDBPath
         'Load Fields
-220:    Dim strLoadFieldsFromDB As String = mRegistry.ReadFromRegistry(Microsoft.Win32.RegistryHive.CurrentUser,
+220:    Dim strSavedFields As String = mRegistry.ReadFromRegistry(Microsoft.Win32.RegistryHive.CurrentUser,
                                                                 "Software\PeldeNor\OSS\" & CurrentFolderKey,
                                                                 "Fields", "")
 280:    cSelectedFields = New cSelectedFields
-290:    strSQL = cSelectedFields.FromString(strLoadFieldsFromDB)
-230:    If strLoadFieldsFromDB <> "" Then
+290:    strSQL = cSelectedFields.FromString(strSavedFields)
+230:    If strSavedFields <> "" Then
 160:        myAdapter = New OleDbDataAdapter(strSQL, cOleDBConnection)
 170:        myAdapter.Fill(cInnerDataSet)
 180:        If cInnerDataSet.Tables.Count > 0 Then
@@ -95,14 +95,14 @@ Partial Public Class frmMain
 660:
 670:
 
-680:                        strMeasureid = Replace(cSelectedField.Settings, strCompositeTAG & "(", "")
-690:                        strMeasureid = Replace(strMeasureid, ")", "")
+680:                        strCompositeDefinition = Replace(cSelectedField.Settings, strCompositeTAG & "(", "")
+690:                        strCompositeDefinition = Replace(strCompositeDefinition, ")", "")
                             ' After the marker and every ")" are removed, the part before "|"
                             ' lists the level names and the part after it lists the source
                             ' columns, matched by position. For example,
                             ' "COMPOSITE(Region,Town|colR,colT)" gives levels Region and Town,
                             ' read from colR and colT.
-                            varItem0 = Split(strMeasureid, "|")
+                            varItem0 = Split(strCompositeDefinition, "|")
 700:                        varItem = Split(varItem0(0), ",")
                             ' The column list needs a "|" and at least as many entries as the
                             ' level list. Otherwise the indexing below raises an error, which goes

@@ -406,33 +406,33 @@ Err_Handler:
 510:    oXMLDoc.AppendChild(rootNode)
         ' The collection is enumerated as Object and cast. An item that is not a cViewField raises
         ' an error and goes to the handler.
-        Dim idx As Object
+        Dim varItem As Object
         Dim oViewField As cViewField
 730:    If colHierarchy.dicList.Count > 0 Then
 740:        rootNode = oXMLDoc.CreateElement("DIMENSIONS")
-750:        For Each idx In colHierarchy.dicList
-760:            oViewField = CType(idx, cViewField)
+750:        For Each varItem In colHierarchy.dicList
+760:            oViewField = CType(varItem, cViewField)
 770:            If Not oViewField Is Nothing Then
 780:                currentNode = rootNode.AppendChild(oXMLDoc.CreateElement("DIMENSION"))
 790:                currentNode.InnerText = oViewField.ToText()
 800:
                 End If
 810:
-            Next idx
+            Next varItem
 820:        oXMLDoc.DocumentElement.AppendChild(rootNode.CloneNode(True))
         End If
 
 850:    If colMeasure.dicList.Count > 0 Then
 860:        rootNode = oXMLDoc.CreateElement("MEASURES")
-870:        For Each idx In colMeasure.dicList
-880:            oViewField = CType(idx, cViewField)
+870:        For Each varItem In colMeasure.dicList
+880:            oViewField = CType(varItem, cViewField)
 890:            If Not oViewField Is Nothing Then
 900:                currentNode = rootNode.AppendChild(oXMLDoc.CreateElement("MEASURE"))
 910:                currentNode.InnerText = oViewField.ToText()
 920:
                 End If
 930:
-            Next idx
+            Next varItem
 940:        oXMLDoc.DocumentElement.AppendChild(rootNode.CloneNode(True))
 950:
         End If
