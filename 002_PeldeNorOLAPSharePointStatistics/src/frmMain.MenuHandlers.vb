@@ -149,9 +149,6 @@ Err_Handler:
         Dim blnIsChartEnabled As Boolean = False
         Dim lCount As Integer
 
-        Dim hier1aOwnerID As String = ""
-        Dim hier1aInternalName As String = ""
-
         ' Errors raised before label 30 report Erl as 0.
         On Error GoTo Err_Handler
 
@@ -386,7 +383,6 @@ Err_Handler:
         Dim rootNodeAttr1 As System.Xml.XmlAttribute
         Dim rootNodeAttr2 As System.Xml.XmlAttribute
         Dim rootNodeAttr3 As System.Xml.XmlAttribute
-        Dim hier1aOwnerID As String = ""
 
         ' An empty path returns before any XML is built.
         If strFullReportPath = "" Then Exit Sub
