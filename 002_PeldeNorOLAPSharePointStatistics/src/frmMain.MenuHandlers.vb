@@ -681,8 +681,8 @@ Err_Handler:
     Private Sub SaveUISettings()
         On Error Resume Next
 
-1:      Dim strGridUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\GridUISettings.uinterface"
-2:      Dim strChartUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\ChartUISettings.uinterface"
+1:      Dim strGridUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\" & CONT_GRID_UI_SETTINGS_FILE
+2:      Dim strChartUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\" & CONT_CHART_UI_SETTINGS_FILE
 
 3:      TolapGrid1.SaveAsXml(strGridUIPath)
 4:      TolapChart1.SaveAsXml(strChartUIPath)
@@ -694,8 +694,8 @@ Err_Handler:
     ''' </summary>
     Private Sub OpenUISettings()
         On Error Resume Next
-1:      Dim strGridUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\GridUISettings.uinterface"
-2:      Dim strChartUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\ChartUISettings.uinterface"
+1:      Dim strGridUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\" & CONT_GRID_UI_SETTINGS_FILE
+2:      Dim strChartUIPath As String = fncClearEndSlash(GetSettingsFolder()) & "\" & CONT_CHART_UI_SETTINGS_FILE
 
 3:      If My.Computer.FileSystem.FileExists(strGridUIPath) Then
 4:          TolapGrid1.LoadDockFrom(strGridUIPath)
