@@ -294,8 +294,8 @@ TraceError:
 100:    For Each cDimension In TolapGrid1.Dimensions
 110:        For Each cHierarchy In cDimension.Hierarchies
 120:
-130:            TolapGrid1.PivotingOut(cHierarchy, 1)
-140:            TolapGrid1.PivotingOut(cHierarchy, 0)
+130:            TolapGrid1.PivotingOut(cHierarchy, TLayoutArea.xRows)
+140:            TolapGrid1.PivotingOut(cHierarchy, TLayoutArea.xColumns)
 
 150:        Next
 160:    Next
@@ -357,16 +357,16 @@ TraceError:
 100:    For Each cDimension In TolapChart1.Dimensions
 110:        For Each cHierarchy In cDimension.Hierarchies
 
-120:            TolapChart1.PivotingOut(cHierarchy, 1)
-130:            TolapChart1.PivotingOut(cHierarchy, 0)
+120:            TolapChart1.PivotingOut(cHierarchy, TLayoutArea.xRows)
+130:            TolapChart1.PivotingOut(cHierarchy, TLayoutArea.xColumns)
 
 140:        Next
 150:    Next
 
 
 180:    For Each cMeasure In TolapChart1.Measures
-190:        TolapChart1.PivotingOut(cMeasure, 1)
-200:        TolapChart1.PivotingOut(cMeasure, 0)
+190:        TolapChart1.PivotingOut(cMeasure, TLayoutArea.xRows)
+200:        TolapChart1.PivotingOut(cMeasure, TLayoutArea.xColumns)
 210:    Next
 220:    Err.Clear()
     End Sub
