@@ -725,8 +725,7 @@ Err_Handler:
     Private Function GetFontFromString(ByVal strFontString As String) As Font
         On Error Resume Next
         Dim strFontProperties As Object = Split(strFontString, ",")
-        Dim fontTemp As New Font(CStr(strFontProperties(0)), CInt(strFontProperties(1)), CInt(strFontProperties(2)), CInt(strFontProperties(3)))
-        GetFontFromString = fontTemp
+        GetFontFromString = New Font(CStr(strFontProperties(0)), CInt(strFontProperties(1)), CInt(strFontProperties(2)), CInt(strFontProperties(3)))
         Err.Clear()
     End Function
 
