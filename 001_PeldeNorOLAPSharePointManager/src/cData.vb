@@ -252,7 +252,6 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim objField As cSharePointField
-        Dim Name As Object
         Dim strFields As String = ""
 
         If objSelectedFields.dicList.Count > 0 Then
@@ -273,7 +272,6 @@ ErrorHandler:
             GetFields = strFields
 
             objField = Nothing
-            Name = Nothing
 
 
         End If

@@ -55,7 +55,6 @@ GestionErreur:
 60:     Dim objTempArray As Object
 70:     Dim objItem As Object
 80:     Dim objField As cSharePointField
-90:     Dim strFieldName As String = ""
 100:    On Error GoTo GestionErreur
 110:    Dim strKey As String
 120:    Dim strFormulaContent As String = ""
@@ -131,9 +130,8 @@ GestionErreur:
     ''' </summary>
     Public Function ToStringRecord() As String
 10:     On Error GoTo GestionErreur
-        Dim objSharePointField As cSharePointField, lngCounter As Integer
+        Dim objSharePointField As cSharePointField
         Dim strRecord As String = ""
-        Dim lngCurrentPosition As Long = 0
         Dim strLine As String
 
 20:     If dicList.Count > 0 Then

@@ -847,8 +847,6 @@ trap:
         Dim strDimensionName As String
 20:
         Dim strDimensionFields As String
-30:
-        Dim strFormula As String
 40:
         On Error GoTo trap
 
@@ -865,8 +863,6 @@ trap:
             strDimensionName = dlgCustomFlds.DimensionName
 80:
             strDimensionFields = dlgCustomFlds.DimensionFields
-90:
-            strFormula = CStr(dlgCustomFlds.Formula)
 100:
             On Error Resume Next
 110:

@@ -195,10 +195,8 @@ DoErr:
 
         If fps.ActiveSheet.NonEmptyRowCount > 0 Then
             Dim varCalculated As Object
-            Dim varHidden As Object
             Dim blnSelected As Boolean
             Dim LngCount As Long
-            Dim varHiddenColumn As Object
             For LngCount = 0 To fps.ActiveSheet.NonEmptyRowCount - 1
 
                 ' An empty or unreadable checkbox cell counts as not selected.
@@ -324,8 +322,6 @@ DoErr:
                     End If
 
                 End If
-                varHiddenColumn = Nothing
-                varHidden = Nothing
             Next
             ' Called after the loop so the labels show complete counts.
             UpdateStatus()
@@ -443,7 +439,6 @@ DoErr:
     ' This sub is use to lock the cells in a specified Row
 
     Public Sub LockCells(ByVal Col As Long, ByVal col2 As Long, ByVal Row As Long, ByVal row2 As Long, ByVal celllock As Boolean, Optional ByVal etype As eOLAPFieldType = eOLAPFieldType.Standard)
-        Dim LngCount As Long
         Dim clrBack As Color
         ' Set cell-locked property
         On Error GoTo ErrorTrap

@@ -15,7 +15,6 @@ Partial Public Class fMain
     Private Sub btnNewCalculatedField_Click(sender As System.Object, e As System.EventArgs) Handles btnNewCalculatedField.Click
         Dim strCalculatedFieldName As String
         Dim strFormula As String
-        Dim strApplyToRowID As String
 40:     On Error GoTo L0
 50:     Dim objNewFormula As New fNewCalculatedMember
 60:     objNewFormula.CalculatedFieldName = ""
@@ -23,7 +22,6 @@ Partial Public Class fMain
 80:     If objNewFormula.ShowDialog = Windows.Forms.DialogResult.OK Then
 90:         strCalculatedFieldName = objNewFormula.CalculatedFieldName
 100:        strFormula = objNewFormula.CalculatedFormula
-110:        strApplyToRowID = objNewFormula.Formula
 120:        On Error Resume Next
 130:        objNewFormula.Dispose()
 140:        objNewFormula = Nothing
@@ -104,10 +102,8 @@ L0:
         Dim arrDimension As Object
         Dim arrDimensionFields As Object
         Dim strArg As String
-        Dim strReturn As String
         Dim strReturnList As String
         Dim strReturnDimension As String
-        Dim strParentID As String
 
 140:    If InStr(Value, "COMPOSITE") > 0 Then
             ' "COMPOSITE(Region,City)" loses "COMPOSITE(" and every ")", giving "Region,City". The
@@ -178,7 +174,6 @@ L0:
 650:        If objNewDimension.ShowDialog() = Windows.Forms.DialogResult.OK Then
 660:            strReturnDimension = objNewDimension.DimensionName
 670:            strReturnList = objNewDimension.DimensionFields
-680:            strReturn = objNewDimension.Formula
 690:            On Error Resume Next
 700:            objNewDimension.Dispose()
 710:            objNewDimension = Nothing
@@ -283,7 +278,6 @@ L0:
 1470:           On Error GoTo L0
 1480:           strReturnDimension = objNewCalcFormula.CalculatedFieldName
 1490:           strReturnList = objNewCalcFormula.CalculatedFormula
-1500:           strReturn = objNewCalcFormula.Formula
 1510:           On Error Resume Next
 1520:           objNewCalcFormula.Dispose()
 1530:           objNewCalcFormula = Nothing
@@ -345,16 +339,11 @@ L0:
     Private Function ExpandSite(ByRef objSiteNode As TreeNode) As Boolean
 10:     On Error GoTo L0
 
-        Dim intCounter As Integer
 20:     Dim blnReturnData As Boolean = False
 30:     Dim objResults As Dictionary(Of String, cField) = Nothing
 40:     Dim objDocResults As Dictionary(Of String, cField) = Nothing
         Dim objItem As cField
-        Dim objNewItem As cField
-        Dim subItems As cField
 80:     Dim newSiteNode As TreeNode = Nothing
-90:     Dim objSite As TreeNode = Nothing
-100:    Dim strDummy As String = ""
 110:    Dim newListNode As TreeNode = Nothing
 
         ' Starts as the node's URL, then is reused for the site part of each list URL when looking
@@ -367,8 +356,6 @@ L0:
 
 160:    lblWarning.Visible = True
 170:    If objSharePointNavigation.ServerPath <> "" Then
-            Dim intCount As Integer
-190:        Dim objParentItem As cField = Nothing
 
 200:        objResults = New Dictionary(Of String, cField)
 210:        objDocResults = New Dictionary(Of String, cField)
@@ -408,7 +395,6 @@ L0:
 
 500:                    blnReturnData = True
 510:                    Application.DoEvents()
-520:                    intCount += 1
 530:                    On Error GoTo L0
 540:                    lblWarning.Text = "Please wait... retrieving site '" & objItem.sName & "'"
 
@@ -445,7 +431,6 @@ L0:
         End If
 810:    objDocResults = Nothing
 820:    objItem = Nothing
-830:    objNewItem = Nothing
 840:    Return blnReturnData
 ' blnAlreadyLoaded is reset only on the success path, not here.
 L0:
@@ -470,7 +455,6 @@ L0:
 90:     strListName = mVariables.objSharePointList.ListName
 100:    If strServerPath = "" Then blnProcessing = False : Exit Sub
 110:    If strListName = "" Then blnProcessing = False : Exit Sub
-        Dim I As Long
 120:    Dim objNewFields As New cSharePointFields
         ' Sized rows 0 to NonEmptyRowCount and columns 0 to 5, one per grid column. The copy fills
         ' rows 0 to NonEmptyRowCount - 1, so the last row stays empty. With no rows, one empty row

@@ -72,7 +72,6 @@ L0:
 140:    Dim strSite As String = ""
 150:    Dim c_CustF As cField
 160:    Dim c_CustSV As cField
-170:    Dim n As TreeNode = Nothing
 180:    Dim nSite As TreeNode = Nothing
 190:    Dim nQuery As TreeNode = Nothing
 200:    Dim strTemp As String = ""

@@ -695,7 +695,6 @@ L0:
         Dim strSQLCol() As String
         Dim cn As System.Data.OleDb.OleDbConnection
         Dim cmd As System.Data.OleDb.OleDbCommand
-        Dim varSQLItemCol As Object
         Dim varSQLItem As Object
         Dim strSQLError As String = ""
         Dim blnReturn As Boolean = False
