@@ -75,7 +75,7 @@ GestionErreur:
 240:                        .Name = strKey
 250:                        .Caption = varArray(lngCounter, 0)
 260:                        .FieldType = GetEquivalentSharePointDataType(CStr(varArray(lngCounter, 1)))
-270:                        .IsSelected = CBool(bolIncludeInRequest)
+270:                        .IsSelected = bolIncludeInRequest
 
 280:                        .functionName = varArray(lngCounter, 4)
 290:                        .Formula = varArray(lngCounter, 5)
