@@ -782,7 +782,7 @@ L0:
 
         On Error GoTo L0
         Dim strBitness As String = ""
-        Dim intRegHiveKey As Integer = &H80000002
+        Dim intRegHiveKey As Integer = Microsoft.Win32.RegistryHive.LocalMachine
         Dim strRegKeyPath As String = "SOFTWARE\Microsoft\Office\14.0\Outlook"
         Dim strRegLeafValueName As String = "Bitness"
         Dim strValueName As String = ""
@@ -790,7 +790,7 @@ L0:
         strBitness = Trim(ReadFromRegistry(intRegHiveKey, strRegKeyPath, strRegLeafValueName, strValueName))
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Microsoft\Office\15.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -798,7 +798,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Microsoft\Office\16.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -806,7 +806,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Microsoft\Office\17.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -814,7 +814,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Wow6432Node\Microsoft\Office\17.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -823,7 +823,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Wow6432Node\Microsoft\Office\16.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -832,7 +832,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Wow6432Node\Microsoft\Office\15.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
@@ -841,7 +841,7 @@ L0:
         End If
 
         If strBitness = "" Then
-            Dim intRegHiveKey2 As Integer = &H80000002
+            Dim intRegHiveKey2 As Integer = Microsoft.Win32.RegistryHive.LocalMachine
             Dim strRegKeyPath2 As String = "SOFTWARE\Wow6432Node\Microsoft\Office\14.0\Outlook"
             Dim strRegLeafValueName2 As String = "Bitness"
             Dim strValueName2 As String = ""
