@@ -26,8 +26,8 @@ Partial Public Class fMain
             .ColumnHeader.Cells(0, 2).Text = "SharePoint Name"
             .Columns(2).Visible = False
             .ColumnHeader.Cells(0, 3).Text = "Include in OLAP"
-            Dim controlC As New CheckBoxCellType
-            .Columns(3).CellType = controlC
+            Dim chkCellType As New CheckBoxCellType
+            .Columns(3).CellType = chkCellType
             .ColumnHeader.Cells(0, 3).HorizontalAlignment = CellHorizontalAlignment.Center
             .Columns(3).HorizontalAlignment = CellHorizontalAlignment.Center
             .ColumnHeader.Cells(0, 4).Text = "Measure"
@@ -215,19 +215,19 @@ DoErr:
 
                         With fps.ActiveSheet
 
-                            Dim strColumn As ComboBoxCellType = New ComboBoxCellType
+                            Dim cboCellType As ComboBoxCellType = New ComboBoxCellType
 
-                            .Cells(LngCount, 4).CellType = strColumn
+                            .Cells(LngCount, 4).CellType = cboCellType
                             .Cells(LngCount, 4).HorizontalAlignment = CellHorizontalAlignment.Center
                             ' Each row gets its own ListBox as its drop-down list control.
-                            Dim zz As New ListBox
-                            Call LoadMeasureFunctionNamesNumber(zz)
-                            zz.BackColor = Color.Beige
-                            zz.BorderStyle = BorderStyle.Fixed3D
-                            zz.ForeColor = Color.Red
-                            zz.ItemHeight = 30
-                            strColumn.Editable = False
-                            strColumn.ListControl = zz
+                            Dim lstFunctions As New ListBox
+                            Call LoadMeasureFunctionNamesNumber(lstFunctions)
+                            lstFunctions.BackColor = Color.Beige
+                            lstFunctions.BorderStyle = BorderStyle.Fixed3D
+                            lstFunctions.ForeColor = Color.Red
+                            lstFunctions.ItemHeight = 30
+                            cboCellType.Editable = False
+                            cboCellType.ListControl = lstFunctions
 
                         End With
 
@@ -271,18 +271,18 @@ DoErr:
                         'Show the drop down lists 
                         With fps.ActiveSheet
 
-                            Dim strColumn As ComboBoxCellType = New ComboBoxCellType
+                            Dim cboCellType As ComboBoxCellType = New ComboBoxCellType
 
-                            .Cells(LngCount, 4).CellType = strColumn
+                            .Cells(LngCount, 4).CellType = cboCellType
                             .Cells(LngCount, 4).HorizontalAlignment = CellHorizontalAlignment.Center
-                            Dim zz As New ListBox
-                            Call LoadMeasureFunctionNamesNumber(zz)
-                            zz.BackColor = Color.Beige
-                            zz.BorderStyle = BorderStyle.Fixed3D
-                            zz.ForeColor = Color.Red
-                            zz.ItemHeight = 30
-                            strColumn.Editable = False
-                            strColumn.ListControl = zz
+                            Dim lstFunctions As New ListBox
+                            Call LoadMeasureFunctionNamesNumber(lstFunctions)
+                            lstFunctions.BackColor = Color.Beige
+                            lstFunctions.BorderStyle = BorderStyle.Fixed3D
+                            lstFunctions.ForeColor = Color.Red
+                            lstFunctions.ItemHeight = 30
+                            cboCellType.Editable = False
+                            cboCellType.ListControl = lstFunctions
 
                         End With
                         fps.ActiveSheet.Cells(LngCount, 4).BackColor = Color.MistyRose
@@ -292,18 +292,18 @@ DoErr:
                         'Get a ComboBoxCellType TypeX
                         With fps.ActiveSheet
 
-                            Dim strColumn As ComboBoxCellType = New ComboBoxCellType
+                            Dim cboCellType As ComboBoxCellType = New ComboBoxCellType
 
-                            .Cells(LngCount, 4).CellType = strColumn
+                            .Cells(LngCount, 4).CellType = cboCellType
                             .Cells(LngCount, 4).HorizontalAlignment = CellHorizontalAlignment.Center
-                            Dim zz As New ListBox
-                            Call LoadMeasureFunctionNamesText(zz)
-                            zz.BackColor = Color.Beige
-                            zz.BorderStyle = BorderStyle.Fixed3D
-                            zz.ForeColor = Color.Red
-                            zz.ItemHeight = 30
-                            strColumn.Editable = False
-                            strColumn.ListControl = zz
+                            Dim lstFunctions As New ListBox
+                            Call LoadMeasureFunctionNamesText(lstFunctions)
+                            lstFunctions.BackColor = Color.Beige
+                            lstFunctions.BorderStyle = BorderStyle.Fixed3D
+                            lstFunctions.ForeColor = Color.Red
+                            lstFunctions.ItemHeight = 30
+                            cboCellType.Editable = False
+                            cboCellType.ListControl = lstFunctions
 
                         End With
 

@@ -37,17 +37,17 @@ Partial Public Class fMain
 240:                .SetText(I, 3, "1")
 250:                .SetText(I, 4, "Sum")
 
-270:                Dim cboLevelType1 As ComboBoxCellType = New ComboBoxCellType
-280:                .Cells(I, 4).CellType = cboLevelType1
+270:                Dim cboCellType As ComboBoxCellType = New ComboBoxCellType
+280:                .Cells(I, 4).CellType = cboCellType
 290:                .Cells(I, 4).HorizontalAlignment = CellHorizontalAlignment.Center
-300:                Dim lstExpand As New ListBox
-310:                mMain.LoadMeasureFunctionNamesNumber(lstExpand)
-320:                lstExpand.BackColor = Color.Beige
-330:                lstExpand.BorderStyle = BorderStyle.Fixed3D
-340:                lstExpand.ForeColor = Color.Red
-350:                lstExpand.ItemHeight = 30
-360:                cboLevelType1.Editable = False
-370:                cboLevelType1.ListControl = lstExpand
+300:                Dim lstFunctions As New ListBox
+310:                mMain.LoadMeasureFunctionNamesNumber(lstFunctions)
+320:                lstFunctions.BackColor = Color.Beige
+330:                lstFunctions.BorderStyle = BorderStyle.Fixed3D
+340:                lstFunctions.ForeColor = Color.Red
+350:                lstFunctions.ItemHeight = 30
+360:                cboCellType.Editable = False
+370:                cboCellType.ListControl = lstFunctions
 
 380:                .SetText(I, 5, strFormula)
 390:                LockCells(0, 2, .RowCount - 1, .RowCount - 1, True, eOLAPFieldType.Calculated)
