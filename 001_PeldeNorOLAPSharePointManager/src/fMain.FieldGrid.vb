@@ -383,16 +383,16 @@ ErrorTrap:
         On Error GoTo ErrorTrap
 
         Dim intChosen As Integer = 0
-        Dim LngCount As Object
+        Dim varSelected As Object
 
 
         With fps.ActiveSheet
             If .NonEmptyRowCount > 0 Then
                 For i As Integer = 0 To .NonEmptyRowCount - 1
 
-                    LngCount = fNZ(.GetText(i, 3), vbBoolean, False)
+                    varSelected = fNZ(.GetText(i, 3), vbBoolean, False)
 
-                    If LngCount = True Then
+                    If varSelected = True Then
                         intChosen = intChosen + 1
                     End If
 

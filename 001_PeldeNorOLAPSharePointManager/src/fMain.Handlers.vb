@@ -205,11 +205,11 @@ L0:
 880:        On Error Resume Next
             ' The text is converted to Integer. If that part is missing or not numeric the value
             ' stays 0, which selects optPrecedence1.
-            Dim strPrecedence As Integer
-890:        strPrecedence = arrValue(2)
+            Dim intPrecedence As Integer
+890:        intPrecedence = arrValue(2)
 900:        Err.Clear()
-            Dim strOperator As Object
-910:        strOperator = Split(arrValue(3), ",")
+            Dim arrOperators As Object
+910:        arrOperators = Split(arrValue(3), ",")
             ' The stored values are field names, while cboFirst to cboThird list captions, hence
             ' GetSharepointFieldCaptionFromName. Operators are selected exactly as stored.
             Dim objNewCalcFormula As New fNewCalculatedMember
@@ -220,7 +220,7 @@ L0:
 960:            .CalculatedFieldName = Value
 970:            .LoadNumericFields(objListFields)
 980:            .txtCaption.Text = Value
-990:            If strPrecedence = 0 Then
+990:            If intPrecedence = 0 Then
 1000:               .optPrecedence1.Checked = True
                 Else
 1020:               .optPrecedence2.Checked = True
@@ -237,7 +237,7 @@ L0:
 1100:           strArg = ""
 1110:           Err.Clear()
 1120:           On Error Resume Next
-1130:           strArg = strOperator(0)
+1130:           strArg = arrOperators(0)
 1140:           If strArg <> "" Then
 1150:               .cboOperator1.Enabled = True
 1160:               .cboOperator1.SelectedItem = strArg
@@ -255,7 +255,7 @@ L0:
 1260:           strArg = ""
 1270:           Err.Clear()
 1280:           On Error Resume Next
-1290:           strArg = strOperator(1)
+1290:           strArg = arrOperators(1)
 1300:           If strArg <> "" Then
 1310:               .cboOperator2.Enabled = True
 1320:               .cboOperator2.SelectedItem = strArg
