@@ -501,7 +501,7 @@ L0:
         If blnAlreadyLoaded = True Then Exit Sub
 20:     If Trim(txtURL.Text) = "" Then Exit Sub
 
-30:     LoadOLAPCube()
+30:     LoadSite()
 
 40:     Exit Sub
 L0:

@@ -34,7 +34,7 @@ L0:
     End Function
 
     Private Sub cmdLoadURL_Click(sender As Object, e As EventArgs) Handles cmdLoadURL.Click
-        Call LoadOLAPCube()
+        Call LoadSite()
     End Sub
 
     ''' <summary>
@@ -42,7 +42,7 @@ L0:
     ''' read. While it runs, the URL controls and the menu are disabled, and both the normal exit
     ''' and the error exit must enable them again and clear blnAlreadyLoaded.
     ''' </summary>
-    Private Function LoadOLAPCube() As Boolean
+    Private Function LoadSite() As Boolean
 10:     On Error GoTo L2
 
 20:     If Trim(txtURL.Text) = "" Then Exit Function

@@ -5,7 +5,7 @@
 Public Module mVariables
 
     ''' <summary>
-    ''' The connection of the site tree (fMain.LoadOLAPCube, ExpandSite).
+    ''' The connection of the site tree (fMain.LoadSite, ExpandSite).
     ''' </summary>
     Public objSharePointNavigation As cSharePointConnection
     ''' <summary>
