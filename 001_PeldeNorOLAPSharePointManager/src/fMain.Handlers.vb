@@ -513,7 +513,7 @@ L0:
     ''' Checked only when a resize ends, so the form can be dragged smaller meanwhile and then snaps
     ''' back to at least 800 by 500.
     ''' </summary>
-    Private Sub frmMain_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
+    Private Sub fMain_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
 10:     On Error GoTo L0
 
 20:     If Me.Width < 800 Then
@@ -531,7 +531,7 @@ L0:
     ''' <summary>
     ''' Runs on every close; closing is never cancelled here.
     ''' </summary>
-    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub fMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         SaveUISettings()
     End Sub
     ''' <summary>
