@@ -492,7 +492,7 @@ L0:
         On Error GoTo L0
 
         'Extract the OSS database from resources to location specified by strPath
-        IO.File.WriteAllBytes(strPath, My.Resources.OLAP.OSS)
+        IO.File.WriteAllBytes(strPath, My.Resources.OSS)
 
         Return True
 

@@ -4,17 +4,17 @@ Option Explicit On
 Namespace My.Resources
 
     '''<summary>
-    '''  The Manager's resources (My Project\Resources.resx), read as My.Resources.OLAP.
+    '''  The Manager's resources (My Project\Resources.resx), read as My.Resources.
     '''</summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
-    Friend Module OLAP
+    Friend Module Resources
 
         Private resourceMan As Global.System.Resources.ResourceManager
 
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    resourceMan = New Global.System.Resources.ResourceManager("PeldeNor.OLAP.SharePoint.Manager.Resources", GetType(OLAP).Assembly)
+                    resourceMan = New Global.System.Resources.ResourceManager("PeldeNor.OLAP.SharePoint.Manager.Resources", GetType(Resources).Assembly)
                 End If
                 Return resourceMan
             End Get
