@@ -66,12 +66,12 @@ L0:
 
         Dim strMsg As String = ""
 100:    Dim lngCount As Integer
-110:    Dim col_custFields As Dictionary(Of String, cField) = Nothing
-120:    Dim col_custFieldsFiltered As Dictionary(Of String, cField) = Nothing
+110:    Dim col_Sites As Dictionary(Of String, cField) = Nothing
+120:    Dim col_Lists As Dictionary(Of String, cField) = Nothing
 130:    Dim blnIsCube As Boolean
 140:    Dim strSite As String = ""
-150:    Dim c_CustF As cField
-160:    Dim c_CustSV As cField
+150:    Dim c_Site As cField
+160:    Dim c_List As cField
 180:    Dim nSite As TreeNode = Nothing
 190:    Dim nQuery As TreeNode = Nothing
 200:    Dim strTemp As String = ""
@@ -102,10 +102,10 @@ L0:
 
 330:    If objSharePointNavigation.blnAuthenticated Then
 
-340:        col_custFields = New Dictionary(Of String, cField)
-350:        col_custFieldsFiltered = New Dictionary(Of String, cField)
+340:        col_Sites = New Dictionary(Of String, cField)
+350:        col_Lists = New Dictionary(Of String, cField)
 
-360:        If objSharePointNavigation.GetWebSite(col_custFields, col_custFieldsFiltered, True, "", intListType) Then
+360:        If objSharePointNavigation.GetWebSite(col_Sites, col_Lists, True, "", intListType) Then
                 ' A site that could be read counts as a cube even if no list is selected later.
                 blnIsCube = True
 
@@ -140,41 +140,41 @@ L0:
 510:            Else
 ' Reached when no list name was typed, and also when loading the named list fails, so the user
 ' still gets the whole site tree. A subsite is nested only if a node keyed by its parent URL
-' already exists. Otherwise it becomes a root node, so the order of col_custFields decides the
-' shape of the tree. Only the first site gets its lists from col_custFieldsFiltered and is
+' already exists. Otherwise it becomes a root node, so the order of col_Sites decides the
+' shape of the tree. Only the first site gets its lists from col_Lists and is
 ' expanded. Every later site gets one blank child so the tree still shows an expand marker. Site
 ' nodes carry their URL in Tag and list nodes carry the list GUID. A list whose site matches the
 ' typed URL and whose name matches strListName is selected and clicked automatically.
 LoadAllSites:
-530:                If col_custFields Is Nothing = False Then
-540:                    If col_custFields.Count > 0 Then
+530:                If col_Sites Is Nothing = False Then
+540:                    If col_Sites.Count > 0 Then
 
 550:                        pWait.Visible = True
 560:                        pFields.Visible = True
 
 570:                        lblProgressMain.Text = "Please wait... retrieving sites and lists"
 
-580:                        For Each c_CustF In col_custFields.Values
+580:                        For Each c_Site In col_Sites.Values
 590:                            System.Windows.Forms.Application.DoEvents()
 
 600:                            lngCount = lngCount + 1
 
 610:                            On Error GoTo L2
 
-620:                            Dim strParentSiteURL As String = GetParentSiteURL(c_CustF.sURL)
+620:                            Dim strParentSiteURL As String = GetParentSiteURL(c_Site.sURL)
 630:                            Dim tNode As TreeNode() = tvSites.Nodes.Find(strParentSiteURL, True)
 
 640:                            If tNode.Length > 0 Then
 650:                                Dim t As TreeNode = tNode(0)
 
-660:                                nSite = t.Nodes.Add(c_CustF.sURL, c_CustF.sName & " (" & LCase(c_CustF.sURL) & ")", "site")
+660:                                nSite = t.Nodes.Add(c_Site.sURL, c_Site.sName & " (" & LCase(c_Site.sURL) & ")", "site")
 
-670:                                nSite.Tag = c_CustF.sURL
+670:                                nSite.Tag = c_Site.sURL
 680:                            Else
-690:                                If tvSites.Nodes.ContainsKey(c_CustF.sURL) = False Then
-700:                                    nSite = tvSites.Nodes.Add(c_CustF.sURL, c_CustF.sName & " (" & LCase(c_CustF.sURL) & ")", "site")
+690:                                If tvSites.Nodes.ContainsKey(c_Site.sURL) = False Then
+700:                                    nSite = tvSites.Nodes.Add(c_Site.sURL, c_Site.sName & " (" & LCase(c_Site.sURL) & ")", "site")
 
-710:                                    nSite.Tag = c_CustF.sURL
+710:                                    nSite.Tag = c_Site.sURL
 720:                                End If
 730:                            End If
 
@@ -183,22 +183,22 @@ LoadAllSites:
 760:                            End If
 
 770:                            If lngCount = 1 Then
-780:                                If col_custFieldsFiltered.Count > 0 Then
-790:                                    For Each c_CustSV In col_custFieldsFiltered.Values
+780:                                If col_Lists.Count > 0 Then
+790:                                    For Each c_List In col_Lists.Values
 800:                                        System.Windows.Forms.Application.DoEvents()
 
 810:                                        If Not nSite Is Nothing Then
-820:                                            If nSite.Nodes.ContainsKey(c_CustSV.sURL) = False Then
+820:                                            If nSite.Nodes.ContainsKey(c_List.sURL) = False Then
 
-830:                                                nQuery = nSite.Nodes.Add(c_CustSV.sURL, c_CustSV.sName & " (" & c_CustSV.Count & ")", GetSharePointListTypeIcon(c_CustSV.ListType))
-840:                                                nQuery.Tag = c_CustSV.GUID
+830:                                                nQuery = nSite.Nodes.Add(c_List.sURL, c_List.sName & " (" & c_List.Count & ")", GetSharePointListTypeIcon(c_List.ListType))
+840:                                                nQuery.Tag = c_List.GUID
 
-850:                                                nQuery.ImageKey = GetSharePointListTypeIcon(c_CustSV.ListType)
+850:                                                nQuery.ImageKey = GetSharePointListTypeIcon(c_List.ListType)
 
-860:                                                strSite = GetSiteURLAndListName(c_CustSV.sURL, "")
+860:                                                strSite = GetSiteURLAndListName(c_List.sURL, "")
 
 870:                                                If LCase(Trim(fncClearEndSlash(txtURL.Text))) = LCase(fncClearEndSlash(strSite)) Then
-880:                                                    If LCase(c_CustSV.sName) = LCase(strListName) Then
+880:                                                    If LCase(c_List.sName) = LCase(strListName) Then
 890:                                                        tvSites.SelectedNode = nQuery
 
 900:                                                        NodeClick(nQuery)
@@ -215,7 +215,7 @@ LoadAllSites:
 
 960:                                End If
 
-970:                                col_custFieldsFiltered.Clear()
+970:                                col_Lists.Clear()
 
 980:                                nSite.Expand()
 990:                            Else
@@ -257,20 +257,20 @@ LoadAllSites:
 1200:       splitMain.Visible = False
 1210:   End If
 
-1220:   If col_custFields Is Nothing = False Then
-1230:       col_custFields.Clear()
+1220:   If col_Sites Is Nothing = False Then
+1230:       col_Sites.Clear()
 1240:   End If
 
-1250:   col_custFields = Nothing
+1250:   col_Sites = Nothing
 
-1260:   If col_custFieldsFiltered Is Nothing = False Then
-1270:       col_custFieldsFiltered.Clear()
+1260:   If col_Lists Is Nothing = False Then
+1270:       col_Lists.Clear()
 1280:   End If
 
-1290:   col_custFieldsFiltered = Nothing
+1290:   col_Lists = Nothing
 
-1300:   c_CustF = Nothing
-1310:   c_CustSV = Nothing
+1300:   c_Site = Nothing
+1310:   c_List = Nothing
 
 1320:   blnAlreadyLoaded = False
 
