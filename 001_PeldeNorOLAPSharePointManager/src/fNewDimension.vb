@@ -125,7 +125,7 @@ err_Handler:
         ' Keyed by caption, so a second pick of the same caption is caught. The first box never
         ' hits this, because the dictionary is still empty.
         Dim colFields As Dictionary(Of String, String)
-        Dim objRP As Object
+        Dim objCaption As Object
         ' Comma list of SharePoint field names, kept in step with the captions in DimensionFields.
         Dim strSelectedFields As String
 
@@ -206,20 +206,20 @@ err_Handler:
 600:        DimensionFields = ""
 
             strSelectedFields = ""
-610:        For Each objRP In colFields.Values
+610:        For Each objCaption In colFields.Values
 
 620:            If DimensionFields = "" Then
                     'this will hold field names we defined ourself
-630:                DimensionFields = objRP
+630:                DimensionFields = objCaption
 
                     'this will hold the corresponding field names from SPS
-640:                strSelectedFields = fMain.GetSharepointFieldNameFromCaption(objRP)
+640:                strSelectedFields = fMain.GetSharepointFieldNameFromCaption(objCaption)
 650:            Else
                     'this will hold field names we defined ourself
-660:                DimensionFields = DimensionFields & "," & objRP
+660:                DimensionFields = DimensionFields & "," & objCaption
 
                     'this will hold the corresponding field names from SPS
-670:                strSelectedFields = strSelectedFields & "," & fMain.GetSharepointFieldNameFromCaption(objRP)
+670:                strSelectedFields = strSelectedFields & "," & fMain.GetSharepointFieldNameFromCaption(objCaption)
 680:            End If
 690:        Next
 
